@@ -218,7 +218,7 @@ Partial Public Class Form1
         getIniFilePath()
         setIni()
         clearINbox()
-        RdIniFile()
+        ReadIniFile(filePathInidata)
         setParam()
         NewTXPWR = ""
         NewCOMMENT = ""

@@ -12,8 +12,6 @@ Partial Public Class Form1
 
     Public wsjtxClockAdj1stFlg As Boolean  'ClockAdjustフラグ
 
-    Public Const THW_NAME As Integer = 11
-    Public Const THW_DUP As Integer = 17
 
     Private Sub WSJTXDTprocess()
         Dim DTtitle As String = " " 'DTadjust title

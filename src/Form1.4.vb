@@ -37,7 +37,6 @@ Partial Public Class Form1
     Public checkkHz As Boolean
 
     Public Const THW_QSL As Integer = 10
-    Public Const THW_NAME As Integer = 11
     Public Const THW_QTH As Integer = 12
 
     Public Const THW_Get_REMARKS2 As Integer = 122 - 8 '2022.12.11Add　114

@@ -54,8 +54,6 @@ Partial Public Class Form1
     Public hqxClockAdj1stFlg As Boolean
     Public ClockAdjCreateLog As String
     Public ClockAdjLogfilePath As String
-    Public Const THW_NAME = 11
-    Public Const THW_DUP = 17
 
     Private Sub HQXDTprocess()
         Dim CaFlag As String = " "

@@ -59,8 +59,6 @@ Partial Public Class Form1
     Public jtdxClockAdj1stFlg As Boolean 'jtdx用 1st flag
     '   Clock Adjust関連
 
-    Public Const THW_NAME As Integer = 11
-    Public Const THW_DUP As Integer = 17
 
 
     '= JT65-HF ===============================================================================

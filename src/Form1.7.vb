@@ -27,7 +27,6 @@ Partial Public Class Form1
 
     Public LogSearchInterval As String
 
-    Public Const THW_DUP As Integer = 17
 
     Private Adif1 As Adif
 

@@ -20,8 +20,6 @@ Partial Public Class Form1
     Dim NewTIME_ON6 As String       'New TIME_ON für MSHV
     Public multiThreadMshv As Integer
     Public Decoder6 As String       'Var for MSHV Decoder Identifikation
-    Public Const THW_NAME As Integer = 11
-    Public Const THW_DUP As Integer = 17
 
 #Region "ADIF Class"
 

@@ -338,8 +338,6 @@ Partial Public Class Form1
     Private divs As Single = 0
     Public Ncounter As Integer = 0
 
-    Public Const THW_NAME As Integer = &HB
-    Public Const THW_DUP As Integer = &H11
 
     Public udpClient As UdpClient = Nothing
 

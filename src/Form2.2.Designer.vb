@@ -70,4 +70,23 @@ Partial Class Form2
     Friend WithEvents Label64 As Label
     Friend WithEvents Label63 As Label
     Friend WithEvents Label61 As Label
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents Button7 As Button
+    Friend WithEvents CheckBox14 As CheckBox
+    Friend WithEvents CheckBox16 As CheckBox
+    Friend WithEvents CheckBox21 As CheckBox
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents GroupBox8 As GroupBox
+    Friend WithEvents GroupBox18 As GroupBox
+    Friend WithEvents GroupBox19 As GroupBox
+    Friend WithEvents Label31 As Label
+    Friend WithEvents Label32 As Label
+    Friend WithEvents Label33 As Label
+    Friend WithEvents Label34 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents Label57 As Label
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents TabPage7 As TabPage
 End Class

@@ -237,7 +237,7 @@ Partial Public Class Form2
     ''' Checking 13 forces 12 on and locks it. Unchecking 13 only unlocks 12, which stays checked
     ''' until changed by hand.
     ''' </summary>
-    Private Sub CheckBox13_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox13_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox13.CheckedChanged
         If CheckBox13.Checked = True Then
             CheckBox12.Checked = True
             CheckBox12.Enabled = False
@@ -250,13 +250,13 @@ Partial Public Class Form2
     ''' <summary>
     ''' Same at-most-one rule for the pair 17 and 20.
     ''' </summary>
-    Private Sub CheckBox17_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox17_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox17.CheckedChanged
         If CheckBox17.Checked = True Then
             CheckBox20.Checked = False
         End If
     End Sub
 
-    Private Sub CheckBox20_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox20_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox20.CheckedChanged
         If CheckBox20.Checked = True Then
             CheckBox17.Checked = False
         End If
@@ -266,7 +266,7 @@ Partial Public Class Form2
     ''' While checked, ComboBox5 mirrors ComboBox4 and cannot be edited. Unchecking keeps the copied
     ''' text.
     ''' </summary>
-    Private Sub CheckBox23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox23.CheckedChanged
         If CheckBox23.Checked = True Then
             ComboBox5.Text = ComboBox4.Text
             ComboBox5.Enabled = False
@@ -279,7 +279,7 @@ Partial Public Class Form2
     ''' <summary>
     ''' Same as CheckBox23 but for ComboBox7, and driven by CheckStateChanged.
     ''' </summary>
-    Private Sub CheckBox26_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox26_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox26.CheckStateChanged
         If CheckBox26.Checked = True Then
             ComboBox7.Text = ComboBox4.Text
             ComboBox7.Enabled = False
@@ -446,7 +446,7 @@ Partial Public Class Form2
     ''' (7, 3) gives "007", (12345, 3) gives "345", and (-7, 3) gives "007" because the sign is cut
     ''' off. A figure outside 1 to 5 gives an empty string.
     ''' </summary>
-    Private Function cntFormat(ByVal counter As Integer, ByVal figure As Integer) As String
+    Friend Shared Function cntFormat(ByVal counter As Integer, ByVal figure As Integer) As String
         Dim cnt As String = ""
 
         Select Case figure
@@ -505,7 +505,7 @@ Partial Public Class Form2
     ''' <summary>
     ''' A selection in ComboBox4 refreshes both mirrored boxes.
     ''' </summary>
-    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox4.SelectedIndexChanged
 
         If CheckBox23.Checked = True Then
             ComboBox5.Text = ComboBox4.Text
@@ -521,7 +521,7 @@ Partial Public Class Form2
     ''' Typed text in ComboBox4 reaches ComboBox5 only. ComboBox7 follows on a selection change or
     ''' when CheckBox26 is checked again.
     ''' </summary>
-    Private Sub ComboBox4_TextChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox4_TextChanged(sender As Object, e As EventArgs) Handles ComboBox4.TextChanged
         If CheckBox23.Checked = True Then
             ComboBox5.Text = ComboBox4.Text
         End If
@@ -532,7 +532,7 @@ Partial Public Class Form2
     ''' relative to it. Main at Left 200 and dialog at 350 stores "150". Width and Height are stored
     ''' as absolute sizes, all as strings.
     ''' </summary>
-    Private Sub Form2_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         _mainForm.SetupLeft = Convert.ToString(Me.Left - _mainForm.Left)
         _mainForm.SetupTop = Convert.ToString(Me.Top - _mainForm.Top)
 

@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form2_Load(sender As Object, e As EventArgs)
+    Private Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Load expects the dialog to be shown with a Form1 as Owner. With no owner, _mainForm is
         ' Nothing and the next line throws. With an owner of another type, this cast throws.
         _mainForm = CType(Me.Owner, Form1)

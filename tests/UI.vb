@@ -1,0 +1,85 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's forms on the test thread: answers the modal dialogs that a step opens and
+''' gives each test its own settings folder (XDG_DATA_HOME is Mono's LocalApplicationData).
+''' </summary>
+Public Module UI
+    ''' <summary>The texts of the message boxes answered by the last Run.</summary>
+    Public Messages As New List(Of String)
+
+    ''' <summary>
+    ''' Runs action while a timer answers each modal dialog: a message box with its default button
+    ''' (or with answer, when given), any other dialog through handle, which must close it.
+    ''' </summary>
+    Public Sub Run(action As Action, Optional handle As Action(Of Form) = Nothing, Optional answer As DialogResult = DialogResult.None)
+        Messages.Clear()
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If Not f.Modal OrElse f.IsDisposed Then Continue For
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                            If answer <> DialogResult.None Then
+                                f.DialogResult = answer
+                            Else
+                                f.AcceptButton.PerformClick()
+                            End If
+                        ElseIf handle IsNot Nothing Then
+                            handle(f)
+                        Else
+                            f.Close()
+                        End If
+                    Next
+                End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
+
+    ''' <summary>Lets the forms' timers and events run for ms milliseconds.</summary>
+    Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing)
+        Run(Sub()
+                Dim sw = Diagnostics.Stopwatch.StartNew()
+                While sw.ElapsedMilliseconds < ms
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(10)
+                End While
+            End Sub, handle)
+    End Sub
+
+    ''' <summary>
+    ''' A new settings folder; with ini lines, a settings file in it. Returns the folder that holds
+    ''' JT_Linker.ini.
+    ''' </summary>
+    Public Function NewHome(ParamArray ini() As String) As String
+        Dim home As String = Path.Combine(Path.GetTempPath(), "jtl-test-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", home)
+        Dim folder As String = Path.Combine(home, "MIDEVO", "JT_Linker")
+        Directory.CreateDirectory(folder)
+        Directory.SetCurrentDirectory(home)
+        If ini.Length > 0 Then File.WriteAllLines(Path.Combine(folder, "JT_Linker.ini"), ini)
+        Return folder
+    End Function
+
+    ''' <summary>Settings that skip the first-start setup: a callsign, grid and location.</summary>
+    Public ReadOnly Station() As String = {"MyCall=JA1TST", "MyGL=PM95", "lotwLocation=Tokyo",
+        "MyCallList=JA1TST", "MyGlList=PM95", "lotwLocationList=Tokyo", "LogSearchInterval=200"}
+
+    ''' <summary>Shows Form1 as the program starts it and lets its start-up timer run.</summary>
+    Public Function Start(ParamArray ini() As String) As Form1
+        NewHome(Station.Concat(ini).ToArray())
+        Dim f As New Form1
+        Run(Sub() f.Show())
+        Pump(3000)
+        Return f
+    End Function
+
+    ''' <summary>Closes Form1 as the user does: FormClosing writes the settings file.</summary>
+    Public Sub Close(f As Form1)
+        Run(Sub() f.Close())
+    End Sub
+End Module
