@@ -89,7 +89,7 @@ Partial Public Class Form1
                             ClockAdjLeft = arTextLine(1)
 
                         Case "ClockAdjTop"
-                            ClockAdjLeft = arTextLine(1)
+                            ClockAdjTop = arTextLine(1)
 
                         Case "ClockAdjWidth"
                             ClockAdjWidth = arTextLine(1)
@@ -133,16 +133,16 @@ Partial Public Class Form1
                         Case "responseDisplayHeight"
                             responseDisplayHeight = arTextLine(1)
 
-                        Case "NetConnectionTimeLeft"
+                        Case "NetConnectionTimeDisplayLeft"
                             NetConnectionTimeLeft = arTextLine(1)
 
-                        Case "NetConnectionTimeTop"
+                        Case "NetConnectionTimeDisplayTop"
                             NetConnectionTimeTop = arTextLine(1)
 
-                        Case "NetConnectionTimeWidth"
+                        Case "NetConnectionTimeDisplayWidth"
                             NetConnectionTimeWidth = arTextLine(1)
 
-                        Case "NetConnectionTimeHeight"
+                        Case "NetConnectionTimeDisplayHeight"
                             NetConnectionTimeHeight = arTextLine(1)
                             NetConnectionTimeHeight = "120"
 
@@ -311,6 +311,7 @@ Partial Public Class Form1
 
                         Case "StartupCount"
                             StartupCount = arTextLine(1)
+                            StartupCounter = Convert.ToInt32(StartupCount)
 
                         Case "checkOFsend"
                             CheckBox1.Checked = Convert.ToBoolean(arTextLine(1))
@@ -897,7 +898,7 @@ Partial Public Class Form1
                             End With
 
                         Case "Remarks2ExtList"
-                            Remarks2ExtList = Split(arTextLine(1), ",", 8)
+                            Remarks2ExtList = Split(arTextLine(1), ",", THW_QSL)
 
                             ComboBox2.Items.Clear()
                             With ComboBox2

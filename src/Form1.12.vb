@@ -563,6 +563,7 @@ Partial Public Class Form1
         ' restored before the ADIF is rebuilt for the other services.
         Dim checkUseSTemp As Boolean = checkUseS
         QslLetters1.setQslLetters("0", "0", "0", "0", "0", "0", "0")
+        AddQslLetters1.setAddQslLetters("0", "0", "0", "0")
         TextBox10.Text = defaultQslLetters
         checkUseS = False
         putAdif()

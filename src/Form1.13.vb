@@ -354,6 +354,7 @@ Partial Public Class Form1
 
         filePathWSJTXAll = filePathLocalAppData & "\WSJT-X\ALL.TXT"
         filePathHqxLog = filePathProgramFiles & "\JT65-HB9HQX\Appfiles\JT65-Log.sqlite"
+        gDataSource = "Data Source=" & filePathHqxLog
         filePathJTDXLogAdi = filePathLocalAppData & "\JTDX\wsjtx_log.adi"
         Dim dt As System.DateTime = System.DateTime.Now
         ' The year is converted to text by late binding under Option Strict Off. With the

@@ -240,7 +240,7 @@ Partial Public Class Form1
             setFilePathMSHV2Log()
 
             If IO.File.Exists(filePathMSHV2LogEdim) Then                            'MSHV2 LOGファイルの存在をチェックする 
-                LinkMSHV2 = "1"
+                LinkMSHV2 = "2"
 
                 'Form 10件ファイルの更新用のコード（最新の１０件のレコードを抽出する）
                 Dim maxline As Integer = buffSize
@@ -262,30 +262,28 @@ Partial Public Class Form1
         End If
 
 
-        '<---- F18 wsjt_log.adi のファイルのセット
-        responce = MsgBox("'18: JTDX: wsjt_log.adi へのリンクを設定してください。" & vbCrLf & "「ＯＫ」：　　　今すぐリンクを設定する時" & vbCrLf &
+        '<---- F18 JTAlert log.adi のファイルのセット
+        responce = MsgBox("'18: JTAlert: log.adi へのリンクを設定してください。" & vbCrLf & "「ＯＫ」：　　　今すぐリンクを設定する時" & vbCrLf &
                         "「キャンセル」：　あとでリンクを設定する時", vbOKCancel)
 
-        ' Asks for the JTDX path a second time. The path chosen here replaces the one from step
-        ' 15, along with OldQSO_DATE5, OldTIME_ON5 and OldCALL5.
         If responce = vbOK Then
             '「ＯＫ」が押された場合の処理
-            setFilePathJTDXLog()
+            setFilePathJTAlertLog()
 
-            If IO.File.Exists(filePathJTDXLogAdi) Then                            'JTDX LOGファイルの存在をチェックする 
-                LinkJTDX = "O"
+            If IO.File.Exists(filePathJTAlertLogAdi) Then                            'JTAlert LOGファイルの存在をチェックする 
+                LinkJTAlert = "O"
 
                 'Form 10件ファイルの更新用のコード（最新の１０件のレコードを抽出する）
                 Dim maxline As Integer = buffSize
                 Dim delimiter As String = ","
-                Dim outString As String = GetJTDX(filePathJTDXLogAdi,
+                Dim outString As String = GetJTAlert(filePathJTAlertLogAdi,
                                                   maxline)
 
-                Call logANAjtdx(outString)
+                Call logANAjtalert(outString)
 
-                OldQSO_DATE5 = NewQSO_DATE5
-                OldTIME_ON5 = NewTIME_ON5
-                OldCALL5 = NewCALL5
+                OldQSO_DATE8 = NewQSO_DATE8
+                OldTIME_ON8 = NewTIME_ON8
+                OldCALL8 = NewCALL8
             Else
                 'ファイルが存在しなかった時の処理（何もない）
             End If

@@ -21,7 +21,7 @@ Partial Public Class Form1
     Public Const THW_SAVEBOX_OFF As Integer = &H80000
     Public Const THW_DX_ENTITY As Integer = &H1000000
 
-    Private Declare Function FindWindow32 Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Private Declare Function FindWindow32 Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByRef lParam As COPYDATASTRUCT) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As Integer) As Integer
 

@@ -40,6 +40,32 @@ Public Module UI
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Runs action and collects the messages of the Form7 windows that it shows: a second thread
+    ''' reads them, since the program blocks its own thread while a notice is up.
+    ''' </summary>
+    Public Function Notices(action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim done As Boolean = False
+        Dim watcher As New Threading.Thread(
+            Sub()
+                While Not done
+                    Try
+                        For Each n In Application.OpenForms.OfType(Of Form7)().ToList()
+                            If n.Label1.Text <> "" AndAlso Not seen.Contains(n.Label1.Text) Then SyncLock seen : seen.Add(n.Label1.Text) : End SyncLock
+                        Next
+                    Catch ex As InvalidOperationException
+                    End Try
+                    Threading.Thread.Sleep(20)
+                End While
+            End Sub)
+        watcher.Start()
+        Run(action)
+        done = True
+        watcher.Join()
+        Return seen
+    End Function
+
     ''' <summary>Lets the forms' timers and events run for ms milliseconds.</summary>
     Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing)
         Run(Sub()

@@ -1,0 +1,5 @@
+#!/usr/bin/env bash
+# Builds the stand-ins of stubs/ (see README): the HAMLOG user32 library.
+set -euo pipefail
+cd "$(dirname "$0")"
+gcc -shared -fPIC -O2 -o hamlog/libuser32.so hamlog/user32.c
