@@ -653,6 +653,9 @@ Partial Public Class Form1
             AdifBand = FreqToBand(TextBox6.Text)      'New
 
             setRemarks()
+            ' WSJT.LOG is not ADIF: the record for the local log and the uploads comes from the boxes.
+            setTextBoxToVar()
+            Adif1.band = AdifBand
             sendLog()
 
             If useCounter = True Then

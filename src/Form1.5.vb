@@ -355,6 +355,9 @@ Partial Public Class Form1
             AdifTimeOff = NewTIME_OFF
             AdifBand = NewBAND
             setRemarks()
+            ' The database row is not ADIF: the record for the local log and the uploads comes from the boxes.
+            setTextBoxToVar()
+            Adif1.band = AdifBand
             'Adifファイルの書き出し
             sendLog()
             If useCounter = True Then

@@ -12,9 +12,9 @@ Public Module UI
 
     ''' <summary>
     ''' Runs action while a timer answers each modal dialog: a message box with its default button
-    ''' (or with answer, when given), any other dialog through handle, which must close it.
+    ''' (or with what answer gives for its text), any other dialog through handle, which must close it.
     ''' </summary>
-    Public Sub Run(action As Action, Optional handle As Action(Of Form) = Nothing, Optional answer As DialogResult = DialogResult.None)
+    Public Sub Run(action As Action, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing)
         Messages.Clear()
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick,
@@ -22,9 +22,10 @@ Public Module UI
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                         If Not f.Modal OrElse f.IsDisposed Then Continue For
                         If f.GetType().Name = "MessageBoxForm" Then
-                            Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                            If answer <> DialogResult.None Then
-                                f.DialogResult = answer
+                            Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                            Messages.Add(text)
+                            If answer IsNot Nothing Then
+                                f.DialogResult = answer(text)
                             Else
                                 f.AcceptButton.PerformClick()
                             End If
@@ -67,14 +68,14 @@ Public Module UI
     End Function
 
     ''' <summary>Lets the forms' timers and events run for ms milliseconds.</summary>
-    Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing)
+    Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing)
         Run(Sub()
                 Dim sw = Diagnostics.Stopwatch.StartNew()
                 While sw.ElapsedMilliseconds < ms
                     Application.DoEvents()
                     Threading.Thread.Sleep(10)
                 End While
-            End Sub, handle)
+            End Sub, handle, answer)
     End Sub
 
     ''' <summary>

@@ -1,0 +1,168 @@
+''' <summary>
+''' Each decoder link: a new QSO that the decoder writes reaches the main window and the local log
+''' (JT_Linker_Log.adi) through Timer1's polling.
+''' </summary>
+Public Class DecoderTests
+    Private Shared Function Adif(call_ As String, time As String) As String
+        Return "<call:" & call_.Length & ">" & call_ & " <gridsquare:4>QM05 <mode:3>FT8 <rst_sent:3>-10 <rst_rcvd:3>-12 " &
+            "<qso_date:8>20261214 <time_on:6>" & time & " <qso_date_off:8>20261214 <time_off:6>" & time &
+            " <band:3>20m <freq:9>14.075123 <station_callsign:6>JA1TST <my_gridsquare:4>PM95 <eor>" & vbCrLf
+    End Function
+
+    Private Shared Function LocalLog(f As Form1) As String
+        Dim p = Path.Combine(Environment.GetEnvironmentVariable("XDG_DATA_HOME"), "MIDEVO", "JT_Linker", "JT_Linker_Log.adi")
+        Return If(File.Exists(p), File.ReadAllText(p), "")
+    End Function
+
+    ''' <summary>Starts with the decoder's file holding one old QSO, then the decoder logs a new one.</summary>
+    Private Shared Function Poll(key As String, file_ As String, header As String, first As String, newer As String) As Form1
+        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim p = Path.Combine(dir, file_)
+        File.WriteAllText(p, header & first)
+        Dim f = Start(key & "=" & p)
+        Assert.NotEqual("JA9NEW", f.TextBox1.Text)
+        File.AppendAllText(p, newer)
+        Pump(1500)
+        Return f
+    End Function
+
+    <Theory>
+    <InlineData("filePathJT65HFLog", "jt65hf_log.adi", "HF: O")>
+    <InlineData("filePathWSJTXLogAdi", "wsjtx_log.adi", "JT-X: O")>
+    <InlineData("filePathJTDXLogAdi", "wsjtx_log.adi", "DX: O")>
+    <InlineData("filePathJTAlertLogAdi", "log.adi", "Al: O")>
+    <InlineData("filePathJS8CallLogAdi", "js8call_log.adi", "JS: O")>
+    Public Sub AdifLogSourceGivesItsNewQso(key As String, file_ As String, link As String)
+        Dim f = Poll(key, file_, "ADIF Export" & vbCrLf & "<adif_ver:5>3.1.0" & vbCrLf & "<eoh>" & vbCrLf,
+                     Adif("JA1OLD", "110000"), Adif("JA9NEW", "120000"))
+        Assert.Contains(link, f.GroupBox1.Text)
+        Assert.Equal("JA9NEW", f.TextBox1.Text)
+        Assert.Equal("-10", f.TextBox4.Text)
+        Assert.Equal("QM05", f.TextBox8.Text)
+        Dim log = LocalLog(f)
+        Close(f)
+        Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214", log)
+        Assert.DoesNotContain("JA1OLD", log)
+    End Sub
+    <Fact>
+    Public Sub WsjtLogAndAllTxtGiveTheNewQso()
+        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim all = Path.Combine(dir, "ALL.TXT")
+        File.WriteAllText(all, "1200  1  -1.0  14.076  JA9NEW JA1TST QM05" & vbCrLf)
+        Dim f = Poll("filePathWSJTAll=" & all & vbCrLf & "filePathWSJTLog", "WSJT.LOG", "",
+                     "2026-12-14,11:00:00,JA1OLD,PM95,14.076,JT65" & vbCrLf, "2026-12-14,12:00:00,JA9NEW,QM05,14.076,JT65" & vbCrLf)
+        Assert.Contains("JT: O", f.GroupBox1.Text)
+        Assert.Equal("JA9NEW", f.TextBox1.Text)
+        Assert.Equal("QM05", f.TextBox8.Text)
+        Dim log = LocalLog(f)
+        Close(f)
+        Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214 <qso_date_off:8>20261214 <time_on:4>1200", log)
+        Assert.Contains("<band:3>20m", log)
+    End Sub
+
+    <Fact>
+    Public Sub HqxDatabaseGivesTheNewQso()
+        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim db = Path.Combine(dir, "JT65-Log.sqlite")
+        Dim cols = {"mycall", "mygrid", "mypwr", "hiscall", "dxcc", "grid", "datetime", "qsoduration", "qrghz", "band", "mode", "sent",
+                    "rcvd", "comment", "adifexported", "mixwexported", "eqslexported", "qslsent", "qslrcvd", "eqslsent", "eqslrcvd",
+                    "dateqslsent", "dateqslrcvd", "txqrghz", "name", "qth", "domain", "qslmanager", "county", "qslmsg",
+                    "dateeqslsent", "dateeqslrcvd", "custom", "iota"}
+        Using con As New System.Data.SQLite.SQLiteConnection("Data Source=" & db)
+            con.Open()
+            Dim cmd = con.CreateCommand()
+            cmd.CommandText = "create table [JA1TST_PM95] (" & String.Join(", ", cols.Select(Function(c) c & " text")) & ")"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim insert = Sub(hiscall As String, datetime As String)
+                         Using con As New System.Data.SQLite.SQLiteConnection("Data Source=" & db)
+                             con.Open()
+                             Dim cmd = con.CreateCommand()
+                             cmd.CommandText = "insert into [JA1TST_PM95] values (" & String.Join(", ", cols.Select(Function(c) "@" & c)) & ")"
+                             For Each c In cols
+                                 cmd.Parameters.AddWithValue("@" & c, "")
+                             Next
+                             cmd.Parameters("@mycall").Value = "JA1TST"
+                             cmd.Parameters("@hiscall").Value = hiscall
+                             cmd.Parameters("@datetime").Value = datetime
+                             cmd.Parameters("@qrghz").Value = "14.076"
+                             cmd.Parameters("@band").Value = "20m"
+                             cmd.Parameters("@mode").Value = "JT65"
+                             cmd.Parameters("@sent").Value = "-10"
+                             cmd.Parameters("@grid").Value = "QM05"
+                             cmd.ExecuteNonQuery()
+                         End Using
+                     End Sub
+        insert("JA1OLD", "202612141100")
+        Dim f = Start("filePathHqxLog=" & db)
+        Assert.Contains("HQX: O", f.GroupBox1.Text)
+        insert("JA9NEW", "202612141200")
+        Pump(1500)
+        Assert.Equal("JA9NEW", f.TextBox1.Text)
+        Assert.Equal("-10", f.TextBox4.Text)
+        Dim log = LocalLog(f)
+        Close(f)
+        Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214", log)
+        Assert.Contains("<band:3>20m <freq:6>14.076 <mode:4>JT65", log)
+    End Sub
+
+    Private Shared Function Edim(call_ As String, time As String) As String
+        Return "20261214;" & time & ";20261214;" & time & ";" & call_ & ";22;-10;-12;QM05;20m;14074;;;" & vbCrLf
+    End Function
+
+    <Theory>
+    <InlineData("filePathMSHVLogEdim", "MSHV: 1")>
+    <InlineData("filePathMSHV2LogEdim", "X 2")>
+    Public Sub MshvLogGivesEveryNewQsoOfOnePoll(key As String, link As String)
+        Dim old = String.Concat(Enumerable.Range(0, 8).Select(Function(i) Edim("JA1OL" & i, "10" & i & "000")))
+        Dim f = Poll(key, "mshvlog.edim", "", old, Edim("JA8NEW", "120000") & Edim("JA9NEW", "120500"))
+        Assert.Contains(link, f.GroupBox1.Text)
+        Assert.Equal("JA8NEW", f.TextBox1.Text)
+        Assert.Equal("FT8", f.TextBox7.Text)
+        Dim log = LocalLog(f)
+        Close(f)
+        Assert.Contains("<call:6>JA9NEW", log)
+        Assert.Contains("<call:6>JA8NEW", log)
+        Assert.DoesNotContain("JA1OL", log)
+    End Sub
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub UdpLoggedQsoGivesTheQso(wrapped As Boolean)
+        Dim port = 23000 + New Random().Next(1000)
+        Dim f = Start("UdpPort=" & port)
+        Assert.Contains("Udp: O", f.GroupBox1.Text)
+        Dim text = "<adif_ver:5>3.1.0<eoh>" & Adif("JA9NEW", "120000")
+        If wrapped Then text = "{""value"":""" & text.Replace("<eor>" & vbCrLf, "") & """}"
+        Using u As New Net.Sockets.UdpClient()
+            Dim b = System.Text.Encoding.UTF8.GetBytes(text)
+            u.Send(b, b.Length, "127.0.0.1", port)
+        End Using
+        Pump(1500)
+        Assert.Equal("JA9NEW", f.TextBox1.Text)
+        Dim log = LocalLog(f)
+        Close(f)
+        Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214", log)
+    End Sub
+    <Fact>
+    Public Sub LinkWizardSetsTheChosenFoldersAndMarksTheLinks()
+        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        NewHome(Station.Concat({"Decoder10Enable=False", "filePathJTAlertLogAdi=" & Path.Combine(dir, "log.adi"),
+                                "filePathMSHV2LogEdim=" & Path.Combine(dir, "mshvlog.edim")}).ToArray())
+        Dim f As New Form1
+        Run(Sub() f.Show())
+        Assert.Contains("Al: X", f.GroupBox1.Text)
+        File.WriteAllText(Path.Combine(dir, "log.adi"), "<eoh>" & vbCrLf & Adif("JA1OLD", "110000"))
+        File.WriteAllText(Path.Combine(dir, "mshvlog.edim"), Edim("JA1OLD", "110000"))
+        ' The user links JTAlert (step 18) and MSHV2 (step 17), and leaves the others for later.
+        Pump(4000, Sub(d) d.AcceptButton.PerformClick(),
+             Function(m) If(m.StartsWith("'1") AndAlso Not (m.StartsWith("'17:") Or m.StartsWith("'18:")), DialogResult.Cancel, DialogResult.OK))
+        Assert.Contains("MSHV: X 2 , Al: O", f.GroupBox1.Text)
+        Close(f)
+    End Sub
+End Class
