@@ -7,9 +7,11 @@ bash "$here/stubs/build.sh"
 export MONO_IOMAP=all LANG=ja_JP.UTF-8
 export LD_LIBRARY_PATH="$here/stubs/hamlog${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 export HAMLOG_RECORD="${HAMLOG_RECORD-$here/hamlog-record.txt}"
-cd "$here"
+export CLOCK_RECORD="${CLOCK_RECORD-$here/clock-record.txt}"
+# The program is started in its own folder, where the Quick Guide lies beside it.
+cd "$here/src/bin/Debug/net48"
 if [ -n "${DISPLAY:-}" ]; then
-  exec mono src/bin/Debug/net48/JTLinker.exe
+  exec mono JTLinker.exe
 else
-  exec xvfb-run -a mono src/bin/Debug/net48/JTLinker.exe
+  exec xvfb-run -a mono JTLinker.exe
 fi

@@ -1111,7 +1111,8 @@ Partial Public Class Form1
 
             ' This runs after both branches, so the Yes/No answer only decides whether details are
             ' shown. Either way the settings file is written with the values the fields hold at
-            ' this point.
+            ' this point, once the reader has let go of it.
+            If sr IsNot Nothing Then sr.Close()
             WtIniFile()
 
         Finally

@@ -16,6 +16,7 @@ Public Module UI
     ''' </summary>
     Public Sub Run(action As Action, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing)
         Messages.Clear()
+        Dim failure As Exception = Nothing
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick,
                 Sub()
@@ -30,7 +31,12 @@ Public Module UI
                                 f.AcceptButton.PerformClick()
                             End If
                         ElseIf handle IsNot Nothing Then
-                            handle(f)
+                            Try
+                                handle(f)
+                            Catch ex As Exception
+                                If failure Is Nothing Then failure = ex
+                                f.Close()
+                            End Try
                         Else
                             f.Close()
                         End If
@@ -39,6 +45,7 @@ Public Module UI
             t.Start()
             action()
         End Using
+        If failure IsNot Nothing Then Throw New Exception("a dialog handler failed", failure)
     End Sub
 
     ''' <summary>
@@ -109,4 +116,13 @@ Public Module UI
     Public Sub Close(f As Form1)
         Run(Sub() f.Close())
     End Sub
+    ''' <summary>Clicks a control that has no PerformClick, such as a label or a text box.</summary>
+    Public Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The settings file of the current test's folder.</summary>
+    Public Function IniText() As String
+        Return File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("XDG_DATA_HOME"), "MIDEVO", "JT_Linker", "JT_Linker.ini"))
+    End Function
 End Module
