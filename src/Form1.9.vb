@@ -531,8 +531,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Follows the same steps as MSHVDTprocess, with three differences: it reads the WSJT-X ALL.TXT
-    ''' path, splits on single spaces, and takes DT from field 2. It shares dtdata, divs, jtdxOlds
+    ''' Follows the same steps as MSHVDTprocess, with three differences: it reads MSHV2's ALL.TXT
+    ''' (filePathMSHV2AllTxt), splits on single spaces, and takes DT from field 2. It shares dtdata, divs, jtdxOlds
     ''' and Ncounter with MSHVDTprocess, so both feed one window and one sequence.
     ''' </summary>
     Private Sub MSHV2DTprocess()
@@ -577,7 +577,7 @@ Partial Public Class Form1
         ' first.
         delimiter = " "
 
-        ALLTXTBuff = GetFileData(filePathWSJTXAll, MSHVStatLen)
+        ALLTXTBuff = GetFileData(filePathMSHV2AllTxt, MSHVStatLen)
         MSHVStatLen = buffSize
 
         Dim reg As New System.Text.RegularExpressions.Regex("\s{2,}")

@@ -12,6 +12,19 @@ Public Class Form3
         Me.Width = Convert.ToInt32(f1.ClockAdjWidth)                     ' Form表示サイズ
         Me.Height = Convert.ToInt32(f1.ClockAdjHeight)
 
+        ' The settings read from the settings file, which the DT processes read from here and
+        ' FormClosing writes back.
+        CheckBox1.Checked = (f1.ClockAdjEnable = "True")
+        CheckBox2.Checked = (f1.ClockAdjReset = "True")
+        CheckBox3.Checked = (f1.ClockAdjCreateLog = "True")
+        ComboBox1.Text = f1.ClockAdjThMin
+        ComboBox2.Text = f1.ClockAdjThMax
+        ComboBox3.Text = f1.ClockAdjUseMin
+        ComboBox4.Text = f1.ClockAdjUseMax
+        ComboBox5.Text = f1.ClockAdjSampleMin
+        ComboBox6.Text = f1.ClockAdjSampleMax
+        ComboBox7.Text = f1.ClockAdjDToffset
+
     End Sub
 
     Private Sub Form3_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
