@@ -94,7 +94,7 @@ Partial Public Class Form1
             ' Entries are joined with commas, so an entry that itself contains a comma cannot be
             ' told apart from two entries when the line is split again.
             sw.WriteLine("defaultQslLettersList=" & String.Join(",", defaultQslLettersList))
-            sw.WriteLine("defaultQslLetters=" & Microsoft.VisualBasic.Left(defaultQslLetters, Len(defaultQslLetters) - 3))
+            sw.WriteLine("defaultQslLetters=" & Microsoft.VisualBasic.Left(defaultQslLetters & "   ", 3))
             sw.WriteLine("defaultQslLettersListIndex=" & defaultQslLettersListIndex.ToString)
             sw.WriteLine("tqslFolderPath=" & tqslFolderPath)
             sw.WriteLine("set2ndLetterNif8J8N=" & set2ndLetterNif8J8N.ToString)

@@ -30,6 +30,8 @@ Public Class ClockTests
     End Function
 
     <Theory>
+    <InlineData("filePathWSJTLog", "WSJT.LOG", "filePathWSJTAll", "1200 1 -10 {0} 1234 0 * CQ JA1ABC PM95")>
+    <InlineData("filePathHqxLog", "JT65-Log.sqlite", "filePathHqxDt", "2026-12-14 12:00:00 JT65A -10 1234 {0,5} CQ JA1ABC PM95")>
     <InlineData("filePathJT65HFLog", "jt65hf_log.adi", "filePathJT65HFLogCsv", "2026-12-14,12:00,-10,1234,#,""{0}"",CQ JA1ABC PM95")>
     <InlineData("filePathWSJTXLogAdi", "wsjtx_log.adi", "filePathWSJTXAll", "261214_120000    14.074 Rx FT8    -10  {0} 1234 CQ JA1ABC PM95")>
     <InlineData("filePathJTDXLogAdi", "wsjtx_log.adi", "filePathJTDXAll", "20261214_120000  -10  {0}  1234 ~ CQ JA1ABC PM95")>
@@ -40,7 +42,11 @@ Public Class ClockTests
         Directory.CreateDirectory(dir)
         Dim all = Path.Combine(dir, "ALL.TXT")
         Dim link = Path.Combine(dir, linkFile)
-        If linkFile.EndsWith(".edim") Then
+        If linkFile = "WSJT.LOG" Then
+            File.WriteAllText(link, "2026-12-14,11:00:00,JA1OLD,PM95,14.076,JT65" & vbCrLf)
+        ElseIf linkFile.EndsWith(".sqlite") Then
+            DecoderTests.HqxInsert(link, "JA1OLD", "202612141100")
+        ElseIf linkFile.EndsWith(".edim") Then
             ' MSHV's monthly ALL.TXT is found from its log folder: X\log\mshvlog.edim gives
             ' X\AllTxtMonthly\ALL_yyyy_MM.TXT.
             Directory.CreateDirectory(Path.Combine(dir, "log"))
@@ -55,9 +61,11 @@ Public Class ClockTests
         File.WriteAllText(all, line("0.1"))
         Dim f = Start(Adjust.Concat({linkKey & "=" & link, allKey & "=" & all}).ToArray())
         Assert.True(f.OwnedForms.OfType(Of Form3)().Single().CheckBox1.Checked)
+        Dim sent = 0
         For Each dt In {"1.0", "0.2", "3.0"}
             File.AppendAllText(all, line(dt))
-            Pump(700)
+            sent += 1
+            Pump(5000, until:=Function() Marks(f).Length = sent)
         Next
         Assert.Equal({"-", "O", "X"}, Marks(f))
         Dim s = Settings()

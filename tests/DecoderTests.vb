@@ -23,7 +23,7 @@ Public Class DecoderTests
         Dim f = Start(key & "=" & p)
         Assert.NotEqual("JA9NEW", f.TextBox1.Text)
         File.AppendAllText(p, newer)
-        Pump(1500)
+        Pump(5000, until:=Function() LocalLog(f).Contains("JA9NEW"))
         Return f
     End Function
 
@@ -62,11 +62,8 @@ Public Class DecoderTests
         Assert.Contains("<band:3>20m", log)
     End Sub
 
-    <Fact>
-    Public Sub HqxDatabaseGivesTheNewQso()
-        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Dim db = Path.Combine(dir, "JT65-Log.sqlite")
+    ''' <summary>Adds a QSO to the HB9HQX edition's database, making it with its table first.</summary>
+    Public Shared Sub HqxInsert(db As String, hiscall As String, datetime As String)
         Dim cols = {"mycall", "mygrid", "mypwr", "hiscall", "dxcc", "grid", "datetime", "qsoduration", "qrghz", "band", "mode", "sent",
                     "rcvd", "comment", "adifexported", "mixwexported", "eqslexported", "qslsent", "qslrcvd", "eqslsent", "eqslrcvd",
                     "dateqslsent", "dateqslrcvd", "txqrghz", "name", "qth", "domain", "qslmanager", "county", "qslmsg",
@@ -74,33 +71,34 @@ Public Class DecoderTests
         Using con As New System.Data.SQLite.SQLiteConnection("Data Source=" & db)
             con.Open()
             Dim cmd = con.CreateCommand()
-            cmd.CommandText = "create table [JA1TST_PM95] (" & String.Join(", ", cols.Select(Function(c) c & " text")) & ")"
+            cmd.CommandText = "create table if not exists [JA1TST_PM95] (" & String.Join(", ", cols.Select(Function(c) c & " text")) & ")"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "insert into [JA1TST_PM95] values (" & String.Join(", ", cols.Select(Function(c) "@" & c)) & ")"
+            For Each c In cols
+                cmd.Parameters.AddWithValue("@" & c, "")
+            Next
+            cmd.Parameters("@mycall").Value = "JA1TST"
+            cmd.Parameters("@hiscall").Value = hiscall
+            cmd.Parameters("@datetime").Value = datetime
+            cmd.Parameters("@qrghz").Value = "14.076"
+            cmd.Parameters("@band").Value = "20m"
+            cmd.Parameters("@mode").Value = "JT65"
+            cmd.Parameters("@sent").Value = "-10"
+            cmd.Parameters("@grid").Value = "QM05"
             cmd.ExecuteNonQuery()
         End Using
-        Dim insert = Sub(hiscall As String, datetime As String)
-                         Using con As New System.Data.SQLite.SQLiteConnection("Data Source=" & db)
-                             con.Open()
-                             Dim cmd = con.CreateCommand()
-                             cmd.CommandText = "insert into [JA1TST_PM95] values (" & String.Join(", ", cols.Select(Function(c) "@" & c)) & ")"
-                             For Each c In cols
-                                 cmd.Parameters.AddWithValue("@" & c, "")
-                             Next
-                             cmd.Parameters("@mycall").Value = "JA1TST"
-                             cmd.Parameters("@hiscall").Value = hiscall
-                             cmd.Parameters("@datetime").Value = datetime
-                             cmd.Parameters("@qrghz").Value = "14.076"
-                             cmd.Parameters("@band").Value = "20m"
-                             cmd.Parameters("@mode").Value = "JT65"
-                             cmd.Parameters("@sent").Value = "-10"
-                             cmd.Parameters("@grid").Value = "QM05"
-                             cmd.ExecuteNonQuery()
-                         End Using
-                     End Sub
-        insert("JA1OLD", "202612141100")
+    End Sub
+
+    <Fact>
+    Public Sub HqxDatabaseGivesTheNewQso()
+        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim db = Path.Combine(dir, "JT65-Log.sqlite")
+        HqxInsert(db, "JA1OLD", "202612141100")
         Dim f = Start("filePathHqxLog=" & db)
         Assert.Contains("HQX: O", f.GroupBox1.Text)
-        insert("JA9NEW", "202612141200")
-        Pump(1500)
+        HqxInsert(db, "JA9NEW", "202612141200")
+        Pump(5000, until:=Function() f.TextBox1.Text = "JA9NEW")
         Assert.Equal("JA9NEW", f.TextBox1.Text)
         Assert.Equal("-10", f.TextBox4.Text)
         Dim log = LocalLog(f)
@@ -142,7 +140,7 @@ Public Class DecoderTests
             Dim b = System.Text.Encoding.UTF8.GetBytes(text)
             u.Send(b, b.Length, "127.0.0.1", port)
         End Using
-        Pump(1500)
+        Pump(5000, until:=Function() f.TextBox1.Text = "JA9NEW")
         Assert.Equal("JA9NEW", f.TextBox1.Text)
         Dim log = LocalLog(f)
         Close(f)
@@ -160,8 +158,9 @@ Public Class DecoderTests
         File.WriteAllText(Path.Combine(dir, "log.adi"), "<eoh>" & vbCrLf & Adif("JA1OLD", "110000"))
         File.WriteAllText(Path.Combine(dir, "mshvlog.edim"), Edim("JA1OLD", "110000"))
         ' The user links JTAlert (step 18) and MSHV2 (step 17), and leaves the others for later.
-        Pump(4000, Sub(d) d.AcceptButton.PerformClick(),
-             Function(m) If(m.StartsWith("'1") AndAlso Not (m.StartsWith("'17:") Or m.StartsWith("'18:")), DialogResult.Cancel, DialogResult.OK))
+        Pump(15000, Sub(d) d.AcceptButton.PerformClick(),
+             Function(m) If(m.StartsWith("'1") AndAlso Not (m.StartsWith("'17:") Or m.StartsWith("'18:")), DialogResult.Cancel, DialogResult.OK),
+             Function() f.GroupBox1.Text.Contains("Al: O"))
         Assert.Contains("MSHV: X 2 , Al: O", f.GroupBox1.Text)
         Close(f)
     End Sub

@@ -13,6 +13,8 @@ Public Module UI
     ''' <summary>
     ''' Runs action while a timer answers each modal dialog: a message box with its default button
     ''' (or with what answer gives for its text), any other dialog through handle, which must close it.
+    ''' A handler that opens another modal dialog must post that step (BeginInvoke), as the user's
+    ''' click would be, so that the timer goes on answering.
     ''' </summary>
     Public Sub Run(action As Action, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing)
         Messages.Clear()
@@ -20,27 +22,27 @@ Public Module UI
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick,
                 Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                        If Not f.Modal OrElse f.IsDisposed Then Continue For
-                        If f.GetType().Name = "MessageBoxForm" Then
-                            Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                            Messages.Add(text)
-                            If answer IsNot Nothing Then
-                                f.DialogResult = answer(text)
-                            Else
-                                f.AcceptButton.PerformClick()
-                            End If
-                        ElseIf handle IsNot Nothing Then
-                            Try
-                                handle(f)
-                            Catch ex As Exception
-                                If failure Is Nothing Then failure = ex
-                                f.Close()
-                            End Try
+                    ' Only the innermost modal dialog is answered: the others wait behind it.
+                    Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso Not x.IsDisposed AndAlso x.Visible)
+                    If f Is Nothing Then Return
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                        Messages.Add(text)
+                        If answer IsNot Nothing Then
+                            f.DialogResult = answer(text)
                         Else
-                            f.Close()
+                            f.AcceptButton.PerformClick()
                         End If
-                    Next
+                    ElseIf handle IsNot Nothing Then
+                        Try
+                            handle(f)
+                        Catch ex As Exception
+                            If failure Is Nothing Then failure = ex
+                            f.Close()
+                        End Try
+                    Else
+                        f.Close()
+                    End If
                 End Sub
             t.Start()
             action()
@@ -74,11 +76,12 @@ Public Module UI
         Return seen
     End Function
 
-    ''' <summary>Lets the forms' timers and events run for ms milliseconds.</summary>
-    Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing)
+    ''' <summary>Lets the forms' timers and events run for ms milliseconds, or until until() holds.</summary>
+    Public Sub Pump(ms As Integer, Optional handle As Action(Of Form) = Nothing, Optional answer As Func(Of String, DialogResult) = Nothing,
+                    Optional until As Func(Of Boolean) = Nothing)
         Run(Sub()
                 Dim sw = Diagnostics.Stopwatch.StartNew()
-                While sw.ElapsedMilliseconds < ms
+                While sw.ElapsedMilliseconds < ms AndAlso Not (until IsNot Nothing AndAlso until())
                     Application.DoEvents()
                     Threading.Thread.Sleep(10)
                 End While

@@ -1,0 +1,198 @@
+''' <summary>
+''' Starts the web logs' stand-in (stubs/weblogs) once for the web tests: the HTTP proxy that
+''' http_proxy and https_proxy name, with its own data folder; ComSpec names the TQSL stand-in.
+''' </summary>
+Public Class WebLogsStandIn
+    Implements IDisposable
+
+    Public ReadOnly Repo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+    Public ReadOnly Data As String = Path.Combine(Path.GetTempPath(), "weblogs-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly server As Diagnostics.Process
+
+    Public Sub New()
+        Dim proxy = Environment.GetEnvironmentVariable("http_proxy")
+        If proxy = "" Then
+            proxy = "http://127.0.0.1:18181"
+            Environment.SetEnvironmentVariable("http_proxy", proxy)
+            Environment.SetEnvironmentVariable("https_proxy", proxy)
+        End If
+        Dim port = New Uri(proxy).Port
+        Environment.SetEnvironmentVariable("ComSpec", Path.Combine(Repo, "stubs", "tqsl", "cmd"))
+        Directory.CreateDirectory(Data)
+        server = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono",
+            """" & Path.Combine(Repo, "stubs", "weblogs", "bin", "Debug", "net48", "WebLogs.exe") & """ " & port & " """ & Data & """ """ &
+            Path.Combine(Repo, "stubs", "weblogs", "certs", "server.pfx") & """") With {.UseShellExecute = False})
+        For i = 1 To 100
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>Empties the data folder and writes the given files into it.</summary>
+    Public Sub Fill(ParamArray files() As String)
+        For Each f In Directory.GetFiles(Data)
+            File.Delete(f)
+        Next
+        For i = 0 To files.Length - 1 Step 2
+            File.WriteAllText(Path.Combine(Data, files(i)), files(i + 1))
+        Next
+    End Sub
+
+    Public Function Read(name As String) As String
+        Dim p = Path.Combine(Data, name)
+        Return If(File.Exists(p), File.ReadAllText(p), "")
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Kill()
+    End Sub
+End Class
+
+''' <summary>
+''' With internet access allowed, sendLog checks the contact and uploads the QSO at eQSL, LoTW,
+''' ClubLog and HRDLog (here the stand-ins), writes the response page and sets the QSL letters.
+''' </summary>
+Public Class WebLogTests
+    Implements IClassFixture(Of WebLogsStandIn)
+
+    Private ReadOnly web As WebLogsStandIn
+    Private Shared ReadOnly Recent As String = DateTime.Now.AddMonths(-1).ToString("yyyy-MM-dd")
+    Private Shared ReadOnly Old As String = DateTime.Now.AddYears(-4).ToString("yyyy-MM-dd")
+
+    Public Sub New(web As WebLogsStandIn)
+        Me.web = web
+    End Sub
+
+    ''' <summary>Sends the sample QSO to JA1ABC again (Resend), as the user does after Test.</summary>
+    Private Function Resend(f As Form1) As String
+        f.Button3.PerformClick()
+        f.TextBox1.Text = "JA1ABC"
+        Run(Sub() f.Button1.PerformClick(), Sub(d) If Not TypeOf d Is Form6 Then d.Close())
+        Return f.TextBox10.Text
+    End Function
+
+    Private Shared Function Page(f As Form1) As String
+        Return File.ReadAllText(Path.Combine(f.fOlderPathInidata.Replace("\", "/"), "responseRoot", "responseMessage.html"))
+    End Function
+
+    <Fact>
+    Public Sub EqslMembershipCheckFindsTheRegisteredCall()
+        web.Fill("eqsl-users.txt", "JA1ABC")
+        Dim f = Start("allowInternetAccess=True", "eqslCheckVerifyMembership=True")
+        Assert.Equal("E  ", Resend(f))
+        Assert.Contains("POST www.eqsl.cc/qslcard/SearchUser.cfm", web.Read("requests.log"))
+        Assert.Contains("JA1ABC is registered", Page(f))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub EqslAgCheckComparesTheListDateWithTheUploadPeriod()
+        web.Fill("AGMemberListDated.txt", "JA1ABC,""" & Old & """" & vbLf & "JA2XYZ,""" & Recent & """" & vbLf)
+        Dim f = Start("allowInternetAccess=True", "eqslCheckVerifyAgMembership=True", "eqslLastUploaded=2 Years")
+        Resend(f)
+        Assert.Contains("JA1ABC : Find callsign on AGMemberListDated.txt.", Page(f))
+        Assert.Contains("No uploaded within this 2 Years.", Page(f))
+        f.eqslLastUploaded = "5 Years"
+        Assert.Equal("A  ", Resend(f))
+        Assert.Contains("Uploaded within this 5 Years.", Page(f))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub EqslUploadIsAcceptedWithTheAccountAndRefusedWithAWrongPassword()
+        web.Fill("eqsl-users.txt", "JA1ABC", "eqsl-accounts.txt", "JA1TST,secret")
+        Dim f = Start("allowInternetAccess=True", "eqslCheckVerifyMembership=True", "eqslCheckUploadAsRequested=True")
+        f.eqslPswd = "secret"
+        Assert.Equal("EE ", Resend(f))
+        Assert.Contains("<call:6>JA1ABC", web.Read("eqsl-uploads.adi"))
+        Assert.Contains("Success to upload to eQSL.", Page(f))
+        f.eqslPswd = "wrong"
+        Assert.Equal("E  ", Resend(f))
+        Assert.Contains("Error to upload to eQSL.", Page(f))
+        Assert.Single(web.Read("eqsl-uploads.adi").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub LotwActivityCheckAndUploadThroughTqsl()
+        web.Fill("lotw-user-activity.csv", "JA1ABC," & Recent & ",12:00:00" & vbLf)
+        Dim f = Start("allowInternetAccess=True", "lotwCheckVerifyMembership=True", "lotwCheckUploadAsRequested=True",
+                      "lotwLastUploaded=1 Year", "tqslFolderPath=" & Path.Combine(web.Repo, "stubs", "tqsl"))
+        Assert.Equal("LL ", Resend(f))
+        Assert.Contains("JA1ABC : Find callsign on LotwUserActivity.csv.", Page(f))
+        Assert.Contains("Success to upload to LoTW.", Page(f))
+        Dim folder = f.fOlderPathInidata.Replace("\", "/")
+        Assert.Contains("Success(0)", File.ReadAllText(Path.Combine(folder, "ResultsErr.txt")))
+        Assert.Contains("<call:6>JA1ABC", File.ReadAllText(Path.Combine(folder, "Upload.adi")))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub ClublogLogSearchAndUpload()
+        web.Fill("lotw-user-activity.csv", "JA1ABC," & Recent & ",12:00:00" & vbLf, "clublog-accounts.txt", "op@example.org,pw,JA1TST")
+        Dim f = Start("allowInternetAccess=True", "lotwCheckVerifyMembership=True", "clublogCheckLogSearch=True",
+                      "clublogCheckUploadAsRequested=True", "clublogEmail=op@example.org")
+        f.lotwCheckVerifyMembership = False
+        f.clublogPswd = "pw"
+        Assert.Equal("CC ", Resend(f))
+        Assert.Contains("JA1ABC : Find callsign on ClubLog.", Page(f))
+        Assert.Contains("<call:6>JA1ABC", web.Read("clublog-uploads.adi"))
+        Assert.Contains("Success to upload to Clublog.", Page(f))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub HrdlogLogSearchAndUpload()
+        web.Fill("hrdlog-accounts.txt", "JA1ABC,c1" & vbLf & "JA1TST,code9",
+                 "hrdlog-uploads.txt", "JA1ABC" & vbTab & DateTime.UtcNow.AddHours(-3).ToString("yyyy-MM-dd HH:mm:ss") & vbTab & "<call:4>JA9Z" & vbLf)
+        Dim f = Start("allowInternetAccess=True", "hrdlogCheckLogSearch=True", "hrdlogCheckUploadAsRequested=True", "hrdlogLastUploaded=1 Month")
+        f.hrdlogCode = "code9"
+        Assert.Equal("#H ", Resend(f))
+        Assert.Contains("JA1ABC : Find callsign on HRDLog.", Page(f))
+        Assert.Contains("Logbook update: 3 hours ago", Page(f))
+        Assert.Contains("JA1TST" & vbTab, web.Read("hrdlog-uploads.txt"))
+        Assert.Contains("Success to upload to HRDLog.", Page(f))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub MembershipFilesAreFetchedAtStartAndTheOldOneIsKeptWhenAFetchFails()
+        web.Fill("AGMemberListDated.txt", "JA1ABC,""" & Recent & """", "lotw-user-activity.csv", "JA1ABC," & Recent & ",12:00:00")
+        Dim folder = NewHome(Station.Concat({"allowInternetAccess=True", "eqslCheckVerifyAgMembership=True", "lotwCheckVerifyMembership=True"}).ToArray())
+        Dim f As New Form1
+        Run(Sub() f.Show())
+        Dim shown = Notices(Sub() Pump(2500))
+        Assert.Contains(shown, Function(n) n.Contains("AGMemberListDated.txt を読み込み込んでいます"))
+        Assert.Contains(shown, Function(n) n.Contains("lotw-user-activity.csv を読み込んでいます"))
+        Assert.Contains("JA1ABC", File.ReadAllText(Path.Combine(folder, "AGMemberListDated.txt")))
+        Assert.Contains("JA1ABC", File.ReadAllText(Path.Combine(folder, "LotwUserActivity.csv")))
+        Close(f)
+
+        web.Fill()
+        Dim g As New Form1
+        Run(Sub() g.Show())
+        Pump(2500)
+        Assert.Contains(Messages, Function(m) m.StartsWith("eQSLサイト上にAGMemberListDated.txtが見つかりません。"))
+        Assert.Contains("JA1ABC", File.ReadAllText(Path.Combine(folder, "AGMemberListDated.txt")))
+        Close(g)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutInternetAccessANoticeAndNoRequest()
+        web.Fill("eqsl-users.txt", "JA1ABC")
+        NewHome(Station.Concat({"allowInternetAccess=False", "eqslCheckVerifyMembership=True", "hrdlogCheckLogSearch=True"}).ToArray())
+        Dim f As New Form1
+        Run(Sub() f.Show())
+        Dim shown = Notices(Sub() Pump(2500))
+        Assert.Contains("インターネット接続の許可が無いので、eQSL、LoTW、ClubLogは使えません。", shown)
+        Assert.Equal("Upload (eQSL: X , LoTW: X , ClubLog: X , HRDLog: X)", f.Label13.Text)
+        Assert.Equal("J  ", Resend(f))
+        Assert.Equal("", web.Read("requests.log"))
+        Close(f)
+    End Sub
+End Class
