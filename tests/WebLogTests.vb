@@ -10,13 +10,13 @@ Public Class WebLogsStandIn
     Private ReadOnly server As Diagnostics.Process
 
     Public Sub New()
-        Dim proxy = Environment.GetEnvironmentVariable("http_proxy")
-        If proxy = "" Then
-            proxy = "http://127.0.0.1:18181"
-            Environment.SetEnvironmentVariable("http_proxy", proxy)
-            Environment.SetEnvironmentVariable("https_proxy", proxy)
-        End If
-        Dim port = New Uri(proxy).Port
+        ' A free port of this machine; the program reads the proxy when it makes its first request.
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port = DirectCast(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
+        Environment.SetEnvironmentVariable("https_proxy", "http://127.0.0.1:" & port)
         Environment.SetEnvironmentVariable("ComSpec", Path.Combine(Repo, "stubs", "tqsl", "cmd"))
         Directory.CreateDirectory(Data)
         server = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono",
