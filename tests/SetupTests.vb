@@ -53,11 +53,14 @@ Public Class SetupTests
     <Fact>
     Public Sub SetupLoadsEveryTabAndOkWritesThemBack()
         Dim f = Start("preFix=X-", "Decoder5Name=My JTDX", "Remarks1List=a1,a2,a3,a4,a5,a6,a7,a8", "RigAndAntList=r0,r1,r2,r3,r4,r5,r6,r7,r8,r9,r10,r11,r12,r13,r14,r15,r16,r17,r18,r19",
-                      "DownloadMembershipFiles=10", "eqslLastUploaded=3 Years", "UdpPort=2444")
+                      "DownloadMembershipFiles=10", "eqslLastUploaded=3 Years", "UdpPort=2444", "useCounter=True", "counter=7", "figures=3",
+                      "useAzDistance=True")
+        f.TextBox8.Text = "PM85"
         Dim seen As New List(Of String)
         Setup(f, {Sub(d)
                      seen.AddRange({d.TextBox1.Text, d.TextBox3.Text, d.RichTextBox1.Text, d.RichTextBox40.Text, d.ComboBox4.Text,
-                                    d.NumericUpDown1.Value.ToString(), d.CheckBox42.Checked.ToString(), d.ComboBox2.Text})
+                                    d.NumericUpDown1.Value.ToString(), d.CheckBox42.Checked.ToString(), d.ComboBox2.Text, d.Label4.Text})
+                     seen.Add(If(d.Label6.Text = f.AzDist AndAlso f.AzDist.EndsWith("km "), "AzDist", d.Label6.Text))
                      d.TextBox1.Text = "Y-"
                      d.RichTextBox1.Text = "hello"
                      d.RichTextBox41.Text = "7M rig"
@@ -65,7 +68,7 @@ Public Class SetupTests
                      d.CheckBox24.Checked = True
                      d.Button1.PerformClick()
                  End Sub})
-        Assert.Equal({"X-", "My JTDX", "a1", "r3", "3 Years", "2444", "True", "JA1TST _ PM95 _ Tokyo"}, seen)
+        Assert.Equal({"X-", "My JTDX", "a1", "r3", "3 Years", "2444", "True", "JA1TST _ PM95 _ Tokyo", "X-007", "AzDist"}, seen)
         Assert.Equal("Y-", f.preFix)
         Assert.Equal("hello", f.Remarks1List(0))
         Assert.Equal("hello", f.ComboBox1.Items(0))
