@@ -7,7 +7,8 @@ dir="$1"
 mkdir -p "$dir"
 cd "$dir"
 if [ ! -f server.pfx ]; then
-  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=JT_Linker weblogs stand-in CA" \
+  # Each CA gets its own name, so that the trust store takes it beside any earlier one.
+  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=JT_Linker weblogs stand-in CA $(date +%s%N)" \
     -keyout ca.key -out ca.crt 2>/dev/null
   openssl req -newkey rsa:2048 -nodes -subj "/CN=www.eqsl.cc" -keyout server.key -out server.csr 2>/dev/null
   printf 'subjectAltName=DNS:www.eqsl.cc,DNS:lotw.arrl.org,DNS:clublog.org,DNS:www.hrdlog.net,DNS:robot.hrdlog.net\nextendedKeyUsage=serverAuth\n' > server.ext
