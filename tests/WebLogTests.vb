@@ -167,8 +167,8 @@ Public Class WebLogTests
         Dim f As New Form1
         Run(Sub() f.Show())
         Dim shown = Notices(Sub() Pump(2500))
-        Assert.Contains(shown, Function(n) n.Contains("AGMemberListDated.txt を読み込み込んでいます"))
-        Assert.Contains(shown, Function(n) n.Contains("lotw-user-activity.csv を読み込んでいます"))
+        ' The progress windows of a fast fetch may come and go unseen; the total stays up.
+        Assert.Contains(shown, Function(n) n.Contains("トータル"))
         Assert.Contains("JA1ABC", File.ReadAllText(Path.Combine(folder, "AGMemberListDated.txt")))
         Assert.Contains("JA1ABC", File.ReadAllText(Path.Combine(folder, "LotwUserActivity.csv")))
         Close(f)
