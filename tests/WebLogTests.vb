@@ -22,13 +22,15 @@ Public Class WebLogsStandIn
         server = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono",
             """" & Path.Combine(Repo, "stubs", "weblogs", "bin", "Debug", "net48", "WebLogs.exe") & """ " & port & " """ & Data & """ """ &
             Path.Combine(Repo, "stubs", "weblogs", "certs", "server.pfx") & """") With {.UseShellExecute = False})
+        ' Ready when a request through the proxy and its TLS comes back, as the program's will.
         For i = 1 To 100
             Try
-                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                Using c As New Net.WebClient()
+                    c.DownloadData("https://www.eqsl.cc/Graphics/AuthGuaranteed.gif")
                 End Using
                 Exit For
-            Catch ex As Net.Sockets.SocketException
-                Threading.Thread.Sleep(100)
+            Catch ex As Net.WebException
+                Threading.Thread.Sleep(200)
             End Try
         Next
     End Sub
