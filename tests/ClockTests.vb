@@ -38,8 +38,7 @@ Public Class ClockTests
     <InlineData("filePathMSHVLogEdim", "mshvlog.edim", "filePathMSHVAllTxt", "120000|-10|FT8|1234|{0}|CQ JA1ABC PM95")>
     <InlineData("filePathMSHV2LogEdim", "mshvlog.edim", "filePathMSHV2AllTxt", "120000  -10  {0}  1234 ~ CQ JA1ABC PM95")>
     Public Sub DecodesOutsideTheBandSetTheClockOnceInsideItNoneAndOutOfRangeAreLeftOut(linkKey As String, linkFile As String, allKey As String, format As String)
-        Dim dir = Path.Combine(Path.GetTempPath(), "dt-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("dt-")
         Dim all = Path.Combine(dir, "ALL.TXT")
         Dim link = Path.Combine(dir, linkFile)
         If linkFile = "WSJT.LOG" Then

@@ -16,8 +16,7 @@ Public Class DecoderTests
 
     ''' <summary>Starts with the decoder's file holding one old QSO, then the decoder logs a new one.</summary>
     Private Shared Function Poll(key As String, file_ As String, header As String, first As String, newer As String) As Form1
-        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("dec-")
         Dim p = Path.Combine(dir, file_)
         File.WriteAllText(p, header & first)
         Dim f = Start(key & "=" & p)
@@ -47,8 +46,7 @@ Public Class DecoderTests
     End Sub
     <Fact>
     Public Sub WsjtLogAndAllTxtGiveTheNewQso()
-        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("dec-")
         Dim all = Path.Combine(dir, "ALL.TXT")
         File.WriteAllText(all, "1200  1  -1.0  14.076  JA9NEW JA1TST QM05" & vbCrLf)
         Dim f = Poll("filePathWSJTAll=" & all & vbCrLf & "filePathWSJTLog", "WSJT.LOG", "",
@@ -91,8 +89,7 @@ Public Class DecoderTests
 
     <Fact>
     Public Sub HqxDatabaseGivesTheNewQso()
-        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("dec-")
         Dim db = Path.Combine(dir, "JT65-Log.sqlite")
         HqxInsert(db, "JA1OLD", "202612141100")
         Dim f = Start("filePathHqxLog=" & db)
@@ -148,8 +145,7 @@ Public Class DecoderTests
     End Sub
     <Fact>
     Public Sub LinkWizardSetsTheChosenFoldersAndMarksTheLinks()
-        Dim dir = Path.Combine(Path.GetTempPath(), "dec-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("dec-")
         NewHome(Station.Concat({"Decoder10Enable=False", "filePathJTAlertLogAdi=" & Path.Combine(dir, "log.adi"),
                                 "filePathMSHV2LogEdim=" & Path.Combine(dir, "mshvlog.edim")}).ToArray())
         Dim f As New Form1

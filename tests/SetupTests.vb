@@ -103,8 +103,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub HqxFolderButtonSetsTheDatabaseAndReadsIt()
-        Dim dir = Path.Combine(Path.GetTempPath(), "hqx-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
+        Dim dir = NewFolder("hqx-")
         Dim f = Start()
         Dim box As String = Nothing
         ' The user picks the folder in the folder dialog; it holds no database, so the box is emptied.

@@ -93,7 +93,7 @@ Public Module UI
     ''' JT_Linker.ini.
     ''' </summary>
     Public Function NewHome(ParamArray ini() As String) As String
-        Dim home As String = Path.Combine(Path.GetTempPath(), "jtl-test-" & Guid.NewGuid().ToString("N"))
+        Dim home As String = NewFolder("jtl-test-")
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", home)
         Dim folder As String = Path.Combine(home, "MIDEVO", "JT_Linker")
         Directory.CreateDirectory(folder)
@@ -127,5 +127,11 @@ Public Module UI
     ''' <summary>The settings file of the current test's folder.</summary>
     Public Function IniText() As String
         Return File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("XDG_DATA_HOME"), "MIDEVO", "JT_Linker", "JT_Linker.ini"))
+    End Function
+    ''' <summary>A new empty folder under the temporary folder, its name starting with prefix.</summary>
+    Public Function NewFolder(prefix As String) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), prefix & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
     End Function
 End Module
