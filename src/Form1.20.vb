@@ -241,11 +241,9 @@ Partial Public Class Form1
             ReDim Preserve eqslPswdList(MyCallList.Length - 1)
             ReDim Preserve encryptEqslPswdList(MyCallList.Length - 1)
             For i As Integer = 0 To eqslPswdList.Length - 1
-                ' In VB, Nothing compares equal to "", so padded slots are skipped here as well as
-                ' blank ones.
-                If eqslPswdList(i) <> "" Then
-                    encryptEqslPswdList(i) = Encrypt(eqslPswdList(i))
-                End If
+                ' Encrypt gives "" for a blank or padded (Nothing) slot, so an entry whose
+                ' password was cleared or whose row was deleted loses its old ciphertext.
+                encryptEqslPswdList(i) = Encrypt(eqslPswdList(i))
             Next
             ReDim Preserve encryptEqslPswdList(MyCallList.Length - 1)
             ' String.Join writes Nothing elements as empty text. For example, three calls with
@@ -263,9 +261,7 @@ Partial Public Class Form1
             ReDim Preserve clublogPswdList(MyCallList.Length - 1)
             ReDim Preserve encryptClublogPswdList(MyCallList.Length - 1)
             For i As Integer = 0 To clublogPswdList.Length - 1
-                If clublogPswdList(i) <> "" Then
-                    encryptClublogPswdList(i) = Encrypt(clublogPswdList(i))
-                End If
+                encryptClublogPswdList(i) = Encrypt(clublogPswdList(i))
             Next
             ReDim Preserve encryptClublogPswdList(MyCallList.Length - 1)
             sw.WriteLine("encryptClublogPswdList=" & String.Join(",", encryptClublogPswdList))
@@ -277,9 +273,7 @@ Partial Public Class Form1
             ReDim Preserve hrdlogCodeList(MyCallList.Length - 1)
             ReDim Preserve encryptHRDlogCodeList(MyCallList.Length - 1)
             For i As Integer = 0 To hrdlogCodeList.Length - 1
-                If hrdlogCodeList(i) <> "" Then
-                    encryptHRDlogCodeList(i) = Encrypt(hrdlogCodeList(i))
-                End If
+                encryptHRDlogCodeList(i) = Encrypt(hrdlogCodeList(i))
             Next
             ReDim Preserve encryptHRDlogCodeList(MyCallList.Length - 1)
             sw.WriteLine("encryptHRDlogCodeList=" & String.Join(",", encryptHRDlogCodeList))

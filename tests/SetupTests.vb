@@ -134,9 +134,10 @@ Public Class SetupTests
                   End Sub},
               Sub(e)
                   Dim l = DirectCast(e, Form5)
-                  For Each row In {"JA2AAA|PM84|Nagoya|pw2", "JA3BBB|PM74|Osaka|pw3"}
+                  For Each row In {"JA2AAA|PM84|Nagoya|pw2|cl2|hr2", "JA3BBB|PM74|Osaka|||"}
                       Dim v = row.Split("|"c)
                       l.TextBox1.Text = v(0) : l.TextBox2.Text = v(1) : l.TextBox3.Text = v(2) : l.TextBox4.Text = v(3)
+                      l.TextBox6.Text = v(4) : l.TextBox7.Text = v(5)
                       l.Button1.PerformClick()
                   Next
                   masked = CStr(l.DataGridView1.Rows(1).Cells(3).Value)
@@ -150,9 +151,27 @@ Public Class SetupTests
         Assert.Equal("***", masked)
         Assert.Equal({"JA2AAA _ PM84 _ Kobe", "JA3BBB _ PM74 _ Osaka"}, offered)
         Assert.Equal({"JA2AAA", "JA3BBB"}, f.MyCallList)
-        Assert.Equal("pw3", f.eqslPswdList(1))
-        Assert.Equal("***", f.eqslPswdListAsterisk(1))
+        Assert.Equal("pw2", f.eqslPswdList(0))
+        Assert.Equal("***", f.eqslPswdListAsterisk(0))
         Close(f)
+
+        ' After a restart the row with passwords is deleted: the row without any that moves up
+        ' keeps none in the settings file.
+        Dim g As New Form1
+        Run(Sub() g.Show())
+        Setup(g, {Sub(d) d.Button4.PerformClick(), Sub(d) d.Button5.PerformClick()},
+              Sub(e)
+                  Dim l = DirectCast(e, Form5)
+                  l.DataGridView1.CurrentCell = l.DataGridView1.Rows(0).Cells(0)
+                  l.Button3.PerformClick()
+                  l.Button4.PerformClick()
+              End Sub)
+        Close(g)
+        Dim h As New Form1
+        Run(Sub() h.Show())
+        Assert.Equal({"JA3BBB"}, h.MyCallList)
+        Assert.Equal({"", "", ""}, {h.eqslPswdList(0), h.clublogPswdList(0), h.hrdlogCodeList(0)})
+        Close(h)
     End Sub
 
     <Fact>
