@@ -348,7 +348,8 @@ Partial Public Class Form1
             sw.WriteLine("ClockAdjSampleMax=" & ClockAdjSampleMax)
             sw.WriteLine("ClockAdjDToffset=" & ClockAdjDToffset)
             sw.WriteLine("ClockAdjCreateLog=" & ClockAdjCreateLog)
-            sw.WriteLine("ClockAdjVisible=" & SetupForm.Visible.ToString)
+            ' In the tray the clock window is hidden; f3VisibleFlag keeps how it was before.
+            sw.WriteLine("ClockAdjVisible=" & If(NotifyIcon1.Visible, f3VisibleFlag, SetupForm.Visible).ToString)
 
             ' Close flushes the buffered lines to disk. Without it the tail of the file may never
             ' be written.

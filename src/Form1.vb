@@ -330,10 +330,10 @@ Partial Public Class Form1
 
     Private sumSize As Integer = 32
     ''' <summary>
-    ''' The bound is read from sumSize once, when the field is created. The array has 33 elements, 0
-    ''' through 32, and changing sumSize afterwards does not resize it.
+    ''' The DT samples of the clock adjust, newest first: room for the largest Max Samples value
+    ''' that the clock window's ComboBox6 offers (256), whatever sumSize is set to.
     ''' </summary>
-    Private dtdata(sumSize) As Single
+    Private dtdata(256) As Single
     Private dtsum As Single = 0
     Private divs As Single = 0
     Public Ncounter As Integer = 0

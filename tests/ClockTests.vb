@@ -34,10 +34,12 @@ Public Class ClockTests
     <InlineData("filePathHqxLog", "JT65-Log.sqlite", "filePathHqxDt", "2026-12-14 12:00:00 JT65A -10 1234 {0,5} CQ JA1ABC PM95")>
     <InlineData("filePathJT65HFLog", "jt65hf_log.adi", "filePathJT65HFLogCsv", "2026-12-14,12:00,-10,1234,#,""{0}"",CQ JA1ABC PM95")>
     <InlineData("filePathWSJTXLogAdi", "wsjtx_log.adi", "filePathWSJTXAll", "261214_120000    14.074 Rx FT8    -10  {0} 1234 CQ JA1ABC PM95")>
+    <InlineData("filePathWSJTXLogAdi", "wsjtx_log.adi", "filePathWSJTXAll", "261214_120000    14.074 Rx FT8    -10  {0} 1234 CQ JA1ABC PM95", "64")>
     <InlineData("filePathJTDXLogAdi", "wsjtx_log.adi", "filePathJTDXAll", "20261214_120000  -10  {0}  1234 ~ CQ JA1ABC PM95")>
     <InlineData("filePathMSHVLogEdim", "mshvlog.edim", "filePathMSHVAllTxt", "120000|-10|FT8|1234|{0}|CQ JA1ABC PM95")>
     <InlineData("filePathMSHV2LogEdim", "mshvlog.edim", "filePathMSHV2AllTxt", "120000  -10  {0}  1234 ~ CQ JA1ABC PM95")>
-    Public Sub DecodesOutsideTheBandSetTheClockOnceInsideItNoneAndOutOfRangeAreLeftOut(linkKey As String, linkFile As String, allKey As String, format As String)
+    Public Sub DecodesOutsideTheBandSetTheClockOnceInsideItNoneAndOutOfRangeAreLeftOut(linkKey As String, linkFile As String, allKey As String, format As String,
+                                                                                      Optional maxSamples As String = "4")
         Dim dir = NewFolder("dt-")
         Dim all = Path.Combine(dir, "ALL.TXT")
         Dim link = Path.Combine(dir, linkFile)
@@ -58,7 +60,7 @@ Public Class ClockTests
         End If
         Dim line = Function(dt As String) String.Format(format, dt) & vbCrLf
         File.WriteAllText(all, line("0.1"))
-        Dim f = Start(Adjust.Concat({linkKey & "=" & link, allKey & "=" & all}).ToArray())
+        Dim f = Start(Adjust.Concat({linkKey & "=" & link, allKey & "=" & all, "ClockAdjSampleMax=" & maxSamples}).ToArray())
         Assert.True(f.OwnedForms.OfType(Of Form3)().Single().CheckBox1.Checked)
         Dim sent = 0
         For Each dt In {"1.0", "0.2", "3.0"}

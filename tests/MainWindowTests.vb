@@ -58,7 +58,9 @@ Public Class MainWindowTests
         Assert.False(f.Visible)
         Assert.False(f.OwnedForms.OfType(Of Form3).Single().Visible)
         Assert.True(f.f3VisibleFlag)
-        Close(f)
+        ' Exit from the tray keeps the clock window shown for the next start.
+        Run(Sub() f.終了ToolStripMenuItem.PerformClick())
+        Assert.Contains("ClockAdjVisible=True", IniText())
     End Sub
 
     <Fact>
