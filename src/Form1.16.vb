@@ -621,7 +621,8 @@ Partial Public Class Form1
             f7.Dispose()
         End If
 
-        If lotwCheckVerifyMembership = True Then
+        ' verifyClublogLogSearch reads the same list.
+        If lotwCheckVerifyMembership = True Or clublogCheckLogSearch = True Then
             Dim f71 As New Form7
             f71.f7Message = eqslMessage + "ファイルが古いので" + vbCrLf + "LoTW から lotw-user-activity.csv を読み込んでいます.........."
             f71.f7Left = Me.Left

@@ -137,9 +137,8 @@ Public Class WebLogTests
     <Fact>
     Public Sub ClublogLogSearchAndUpload()
         web.Fill("lotw-user-activity.csv", "JA1ABC," & Recent & ",12:00:00" & vbLf, "clublog-accounts.txt", "op@example.org,pw,JA1TST")
-        Dim f = Start("allowInternetAccess=True", "lotwCheckVerifyMembership=True", "clublogCheckLogSearch=True",
-                      "clublogCheckUploadAsRequested=True", "clublogEmail=op@example.org")
-        f.lotwCheckVerifyMembership = False
+        ' The log search reads the LoTW activity list, fetched at start for it alone.
+        Dim f = Start("allowInternetAccess=True", "clublogCheckLogSearch=True", "clublogCheckUploadAsRequested=True", "clublogEmail=op@example.org")
         f.clublogPswd = "pw"
         Assert.Equal("CC ", Resend(f))
         Assert.Contains("JA1ABC : Find callsign on ClubLog.", Page(f))
