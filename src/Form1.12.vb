@@ -559,13 +559,10 @@ Partial Public Class Form1
     End Sub
     Private Sub sendLog()
 
-        ' checkUseS is forced False for the first ADIF, which the eQSL checks use, and
-        ' restored before the ADIF is rebuilt for the other services.
-        Dim checkUseSTemp As Boolean = checkUseS
         QslLetters1.setQslLetters("0", "0", "0", "0", "0", "0", "0")
         AddQslLetters1.setAddQslLetters("0", "0", "0", "0")
         TextBox10.Text = defaultQslLetters
-        checkUseS = False
+        ' One record per send: the local log and every upload use this ADIF.
         putAdif()
         resText = ""
 
@@ -574,8 +571,6 @@ Partial Public Class Form1
             sendEqslLog()
         End If
 
-        checkUseS = checkUseSTemp
-        putAdif()
         If allowInternetAccess Then
             '== Upload Log to Server ======================================================================
             sendLotwLog()

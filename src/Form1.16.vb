@@ -177,7 +177,8 @@ Partial Public Class Form1
         Adif1.name = TextBox11.Text
         Adif1.adif_qth = TextBox12.Text
         Adif1.comment = Label1.Text
-        Adif1.notes = Label12.Text
+        ' makeAdif adds the remarks Label11 and Label12 to comment and notes.
+        Adif1.notes = ""
         Adif1.qslmsg = Label1.Text + Label12.Text
         Adif1.prop_mode = ""
         Adif1.tx_pwr = ""
@@ -667,6 +668,13 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub timeSet(ByVal str As String)
+        ' A "J" date and time were already turned local (WSJTprocess or an earlier call): they go
+        ' back to UTC first, so the rule below and the conversion to local run on UTC once.
+        If Mid(TextBox3.Text, 6, 1) = "J" Then
+            Dim utcTime As DateTime = DateTime.Parse("20" + TextBox2.Text + " " + Mid(TextBox3.Text, 1, 5)).ToUniversalTime()
+            TextBox2.Text = Mid(utcTime.ToString("yyyy/MM/dd"), 3, 8)
+            TextBox3.Text = utcTime.ToString("HH:mm") + "U"
+        End If
         ' When the shown hour is 00 and the new time is hour 23, the contact lies before midnight,
         ' so the date steps back a day. Example: "24/03/01" becomes "24/02/29". Mid(...,3,8) drops
         ' the century.

@@ -303,6 +303,9 @@ Partial Public Class Form1
                     NewMODE = ""
             End Select
         End If
+        ' The ADIF carries the mode name and the frequency that the boxes show.
+        Adif1.freq = NewFREQ
+        Adif1.mode = NewMODE
 
         NewSUBMODE = Adif1.submode
         NewGRID = Adif1.gridsqure
@@ -474,6 +477,9 @@ Partial Public Class Form1
                     NewMODE = ""
             End Select
         End If
+        ' The ADIF carries the mode name and the frequency that the boxes show.
+        Adif1.freq = NewFREQ
+        Adif1.mode = NewMODE
 
         NewSUBMODE = Adif1.submode
         NewGRID = Adif1.gridsqure

@@ -66,8 +66,8 @@ Partial Public Class Form1
         '一応既存のコメントとnotesをQSLメッセージとして保存
         Adif1.qslmsg = Adif1.comment
         ' qslmsg was copied from comment before the label text is added, so it holds only the
-        ' original comment. This method changes comment and notes in Adif1 itself, so a second
-        ' call on the same record appends Label11 and Label12 again.
+        ' original comment. This method adds Label11 and Label12 to comment and notes in Adif1
+        ' itself, so it runs once per record (putAdif in sendLog).
         Adif1.comment = Adif1.comment & Label11.Text
         Adif1.notes = Adif1.notes & Label12.Text
         If (Adif1.comment <> "") Then

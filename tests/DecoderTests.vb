@@ -14,12 +14,20 @@ Public Class DecoderTests
         Return If(File.Exists(p), File.ReadAllText(p), "")
     End Function
 
+    ''' <summary>The remarks that the tests choose; the local log holds each of them once.</summary>
+    Private Shared ReadOnly Remarks() As String = {"Remarks1List=TNX FB QSO,b,c,d,e,f,g,h", "Remarks1Default=TNX FB QSO",
+        "Remarks2List=via UDP bar,b,c,d,e,f,g,h", "Remarks2Default=via UDP bar"}
+
+    Private Shared Function Count(log As String, what As String) As Integer
+        Return Text.RegularExpressions.Regex.Matches(log, Text.RegularExpressions.Regex.Escape(what)).Count
+    End Function
+
     ''' <summary>Starts with the decoder's file holding one old QSO, then the decoder logs a new one.</summary>
-    Private Shared Function Poll(key As String, file_ As String, header As String, first As String, newer As String) As Form1
+    Private Shared Function Poll(key As String, file_ As String, header As String, first As String, newer As String, ParamArray ini() As String) As Form1
         Dim dir = NewFolder("dec-")
         Dim p = Path.Combine(dir, file_)
         File.WriteAllText(p, header & first)
-        Dim f = Start(key & "=" & p)
+        Dim f = Start({key & "=" & p}.Concat(ini).ToArray())
         Assert.NotEqual("JA9NEW", f.TextBox1.Text)
         File.AppendAllText(p, newer)
         Pump(5000, until:=Function() LocalLog(f).Contains("JA9NEW"))
@@ -44,20 +52,38 @@ Public Class DecoderTests
         Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214", log)
         Assert.DoesNotContain("JA1OLD", log)
     End Sub
+    ''' <summary>
+    ''' A JA contact after 15:00 UTC, seen in JST: the boxes show the next day once, however many
+    ''' ALL.TXT lines (our call, his call, his report at column 36 behind a "*") match.
+    ''' </summary>
     <Fact>
     Public Sub WsjtLogAndAllTxtGiveTheNewQso()
-        Dim dir = NewFolder("dec-")
-        Dim all = Path.Combine(dir, "ALL.TXT")
-        File.WriteAllText(all, "1200  1  -1.0  14.076  JA9NEW JA1TST QM05" & vbCrLf)
-        Dim f = Poll("filePathWSJTAll=" & all & vbCrLf & "filePathWSJTLog", "WSJT.LOG", "",
-                     "2026-12-14,11:00:00,JA1OLD,PM95,14.076,JT65" & vbCrLf, "2026-12-14,12:00:00,JA9NEW,QM05,14.076,JT65" & vbCrLf)
-        Assert.Contains("JT: O", f.GroupBox1.Text)
-        Assert.Equal("JA9NEW", f.TextBox1.Text)
-        Assert.Equal("QM05", f.TextBox8.Text)
-        Dim log = LocalLog(f)
-        Close(f)
-        Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214 <qso_date_off:8>20261214 <time_on:4>1200", log)
-        Assert.Contains("<band:3>20m", log)
+        Environment.SetEnvironmentVariable("TZ", "Asia/Tokyo")
+        TimeZoneInfo.ClearCachedData()
+        Try
+            Dim dir = NewFolder("dec-")
+            Dim all = Path.Combine(dir, "ALL.TXT")
+            Dim rx = Function(hhmm As String, report As String) (hhmm & "  -10  0.1  1234").PadRight(28) & "*      " & ("JA1TST JA9NEW " & report).PadRight(40) & vbCrLf
+            File.WriteAllText(all, rx("1509", "-15") & rx("1510", "R-14"))
+            Dim f = Poll("filePathWSJTAll=" & all & vbCrLf & "filePathWSJTLog", "WSJT.LOG", "",
+                         "2026-12-14,11:00:00,JA1OLD,PM95,14.076,JT65" & vbCrLf, "2026-12-14,15:09:00,JA9NEW,QM05,14.076,JT65" & vbCrLf, Remarks)
+            Assert.Contains("JT: O", f.GroupBox1.Text)
+            Assert.Equal("JA9NEW", f.TextBox1.Text)
+            Assert.Equal("QM05", f.TextBox8.Text)
+            Assert.Equal("-15", f.TextBox5.Text)
+            Assert.Equal("26/12/15", f.TextBox2.Text)
+            Assert.Equal("00:09J", f.TextBox3.Text)
+            Dim log = LocalLog(f)
+            Close(f)
+            Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214 <qso_date_off:8>20261214 <time_on:4>1509", log)
+            Assert.Contains("<band:3>20m", log)
+            Assert.Equal(1, Count(log, "<call:6>JA9NEW"))
+            Assert.Equal(1, Count(log, "TNX FB QSO"))
+            Assert.Contains("TNX FB QSO <notes:11>via UDP bar <", log)
+        Finally
+            Environment.SetEnvironmentVariable("TZ", Nothing)
+            TimeZoneInfo.ClearCachedData()
+        End Try
     End Sub
 
     ''' <summary>Adds a QSO to the HB9HQX edition's database, making it with its table first.</summary>
@@ -113,14 +139,17 @@ Public Class DecoderTests
     <InlineData("filePathMSHV2LogEdim", "X 2")>
     Public Sub MshvLogGivesEveryNewQsoOfOnePoll(key As String, link As String)
         Dim old = String.Concat(Enumerable.Range(0, 8).Select(Function(i) Edim("JA1OL" & i, "10" & i & "000")))
-        Dim f = Poll(key, "mshvlog.edim", "", old, Edim("JA8NEW", "120000") & Edim("JA9NEW", "120500"))
+        Dim f = Poll(key, "mshvlog.edim", "", old, Edim("JA8NEW", "120000") & Edim("JA9NEW", "120500"), "checkFcnv=True")
         Assert.Contains(link, f.GroupBox1.Text)
         Assert.Equal("JA8NEW", f.TextBox1.Text)
         Assert.Equal("FT8", f.TextBox7.Text)
+        Assert.Equal("14.074", f.TextBox6.Text)
         Dim log = LocalLog(f)
         Close(f)
+        ' The ADIF carries the mode name and the frequency in MHz that the boxes show.
         Assert.Contains("<call:6>JA9NEW", log)
         Assert.Contains("<call:6>JA8NEW", log)
+        Assert.Equal(2, Count(log, "<freq:6>14.074 <mode:3>FT8 "))
         Assert.DoesNotContain("JA1OL", log)
     End Sub
 
@@ -129,7 +158,7 @@ Public Class DecoderTests
     <InlineData(True)>
     Public Sub UdpLoggedQsoGivesTheQso(wrapped As Boolean)
         Dim port = 23000 + New Random().Next(1000)
-        Dim f = Start("UdpPort=" & port)
+        Dim f = Start({"UdpPort=" & port}.Concat(Remarks).ToArray())
         Assert.Contains("Udp: O", f.GroupBox1.Text)
         Dim text = "<adif_ver:5>3.1.0<eoh>" & Adif("JA9NEW", "120000")
         If wrapped Then text = "{""value"":""" & text.Replace("<eor>" & vbCrLf, "") & """}"
@@ -142,6 +171,9 @@ Public Class DecoderTests
         Dim log = LocalLog(f)
         Close(f)
         Assert.Contains("<call:6>JA9NEW <qso_date:8>20261214", log)
+        ' One record for the QSO, each remark once.
+        Assert.Equal(1, Count(log, "<call:6>JA9NEW"))
+        Assert.Contains("<comment:10>TNX FB QSO <notes:11>via UDP bar <", log)
     End Sub
     <Fact>
     Public Sub LinkWizardSetsTheChosenFoldersAndMarksTheLinks()
