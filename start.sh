@@ -22,5 +22,5 @@ cd "$here/src/bin/Debug/net48"
 if [ -n "${DISPLAY:-}" ]; then
   mono JTLinker.exe
 else
-  xvfb-run -a mono JTLinker.exe
+  xvfb-run -a -s -noreset mono JTLinker.exe
 fi
