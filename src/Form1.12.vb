@@ -270,7 +270,7 @@ Partial Public Class Form1
                     ' Timeout comes after tryCount polls. The loop sleeps QthSearchInterval
                     ' before each poll, so the wait is roughly QthSearchMax plus the message
                     ' round trips.
-                    If countCheck > tryCount Then
+                    If countCheck >= tryCount Then
                         f7.Dispose()
                         Me.TopMost = True
                         Dim ms7 As String = "エンティティサーチがタイムアウトです(" & QthSearchMax & "mS)"

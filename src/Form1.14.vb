@@ -97,12 +97,14 @@ Partial Public Class Form1
 
                 ' Split replaces this array, so its size does not limit the field count.
                 Dim outStringWords() As String = New String(6) {}                   'データ用バッファを定義する
-                outStringWords = outString.Split(delimiter)                         'カンマ単位でデータを分割する
-                ' Field 0 is the date, 1 the time and 2 the call. A line with fewer than three
-                ' comma-separated fields throws IndexOutOfRangeException here.
-                OldQSO_DATE2 = outStringWords(0)                                    'OLDに記録
-                OldTIME_ON2 = outStringWords(1)
-                OldCALL2 = outStringWords(2)
+                outStringWords = Split(outString, delimiter)                        'カンマ単位でデータを分割する
+                ' Field 0 is the date, 1 the time and 2 the call. An empty log or a last line with
+                ' fewer than three comma-separated fields leaves the Old values as they are.
+                If outStringWords.Length > 2 Then
+                    OldQSO_DATE2 = outStringWords(0)                                    'OLDに記録
+                    OldTIME_ON2 = outStringWords(1)
+                    OldCALL2 = outStringWords(2)
+                End If
             Else
                 'ファイルが存在しなかった時の処理（何もない）
             End If
@@ -329,11 +331,14 @@ Partial Public Class Form1
 
             Dim outStringWords() As String
 
-            ' The line is split on commas, and fields 0 to 2 must exist.
-            outStringWords = outString.Split(delimiter)                     'カンマ単位でデータを分割する
-            OldQSO_DATE2 = outStringWords(0)                                'old data Record
-            OldTIME_ON2 = outStringWords(1)
-            OldCALL2 = outStringWords(2)
+            ' The line is split on commas. An empty log or a line without fields 0 to 2 leaves
+            ' the Old values as they are.
+            outStringWords = Split(outString, delimiter)                    'カンマ単位でデータを分割する
+            If outStringWords.Length > 2 Then
+                OldQSO_DATE2 = outStringWords(0)                                'old data Record
+                OldTIME_ON2 = outStringWords(1)
+                OldCALL2 = outStringWords(2)
+            End If
         Else
             LinkWSJT = "X"
         End If
@@ -419,10 +424,15 @@ Partial Public Class Form1
                                               maxline,
                                               multiThreadMshv2)
 
-            Call logANAmshv2(outString)
-            OldQSO_DATE7 = NewQSO_DATE7                                 'old data Record
-            OldTIME_ON7 = NewTIME_ON7
-            OldCALL7 = NewCALL7
+            ' "-1" marks a failed read, as for MSHV.
+            If outString <> "-1" Then
+                Call logANAmshv2(outString)
+                OldQSO_DATE7 = NewQSO_DATE7                                 'old data Record
+                OldTIME_ON7 = NewTIME_ON7
+                OldCALL7 = NewCALL7
+            Else
+                LinkMSHV2 = "X"
+            End If
         Else
             LinkMSHV2 = "X"
         End If

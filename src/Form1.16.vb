@@ -129,7 +129,7 @@ Partial Public Class Form1
             End If
         End If
         Dim useTextBox3Date As DateTime = DateTime.Parse(useTextBox3)
-        Dim qsoDateTime As DateTime
+        Dim qsoDateTime As DateTime = useTextBox3Date
         If TextBox3.Text <> "" Then
             ' A sixth character "J" marks a time that timeSet converted to local, so it is turned
             ' back to UTC. The "U" times are used as they are.
@@ -176,10 +176,10 @@ Partial Public Class Form1
         Adif1.qsl_via = TextBox10.Text
         Adif1.name = TextBox11.Text
         Adif1.adif_qth = TextBox12.Text
-        Adif1.comment = Label1.Text
         ' makeAdif adds the remarks Label11 and Label12 to comment and notes.
+        Adif1.comment = ""
         Adif1.notes = ""
-        Adif1.qslmsg = Label1.Text + Label12.Text
+        Adif1.qslmsg = Label11.Text + Label12.Text
         Adif1.prop_mode = ""
         Adif1.tx_pwr = ""
         Adif1.adif_operator = ""
@@ -581,6 +581,7 @@ Partial Public Class Form1
                         eqslPswdListAsterisk(i) = New String("*"c, Decrypt(eqsl_pswd).Length)
                     Else
                         eqslPswdList(i) = ""
+                        eqslPswdListAsterisk(i) = ""
                     End If
                 Next
             ElseIf dr2 = System.Windows.Forms.DialogResult.Cancel Then

@@ -122,12 +122,15 @@ Partial Public Class Form1
 
         Try
             If UdpRcvFlg = True Then
+                ' Cleared as the message is taken, so a message that throws below is not parsed
+                ' again on the next poll, and one that arrives meanwhile raises it again.
+                UdpRcvFlg = False
                 dummy = UdpMsg
                 ' Some senders wrap the record as JSON with a "value":" key. If that marker is
                 ' absent (length 1), the whole message is treated as raw ADIF.
                 aw = Split(dummy, "value"":""")
                 If aw.Length = 1 Then
-                    s = UdpMsg
+                    s = dummy
                 Else
                     If aw(1) <> """}" Then
                         ' The closing "} becomes <eor> so the record gets a terminator. Example:
@@ -139,9 +142,6 @@ Partial Public Class Form1
 
                 End If
 
-                ' Cleared before parsing, so a message that throws below is not parsed again on
-                ' the next poll.
-                UdpRcvFlg = False
                 ' Only the exact forms <EOH> and <eoh> are recognised as the header end. The last
                 ' piece after the split is the record part, or the whole string when there is no
                 ' header.
@@ -242,7 +242,7 @@ Partial Public Class Form1
                         ' These are assigned before setRemarks and sendLog run below.
                         AdifQsoDate = NewQSO_DATE10
                         AdifTimeOn = NewTIME_ON10
-                        AdifTimeOff = NewTIME_OFF
+                        AdifTimeOff = NewTIME_OFF10
                         AdifBand = NewBAND
 
                         '定型 in 返送文字
@@ -508,13 +508,14 @@ Partial Public Class Form1
         'lotwUpload用パラメータ
         Dim strLotwLocation As String
         If lotwLocation <> "" Then
-            strLotwLocation = " -d -l " & lotwLocation & " -u -a all -x "
+            strLotwLocation = " -d -l """ & lotwLocation & """ -u -a all -x "
         Else
             strLotwLocation = " -d -u -a all -x "
         End If
 
         ' Example: /c "<tqslFolderPath>\tqsl.exe" -d -u -a all -x <AdiFile> 1>Results.txt
-        ' 2>ResultsErr.txt. The -l part is added only when lotwLocation is set.
+        ' 2>ResultsErr.txt. The -l part, with the location name quoted, is added only when
+        ' lotwLocation is set.
         p.StartInfo.Arguments = "/c """ & lotwUploadFilePath & """" & strLotwLocation & AdiFile & " 1>" & fileName & " 2>" & resultFilename  '絶対パス指定を "" でくくる
 
         Dim result As String = ""
@@ -747,9 +748,13 @@ Partial Public Class Form1
 
         '  POST送信する 戻り値で結果を確認
         Dim resultBytes As Byte()
-        resultBytes = wc.UploadValues(uri, prm)
+        Try
+            resultBytes = wc.UploadValues(uri, prm)
+        Finally
+            wc.Dispose()
+        End Try
         ' Replaces searchText instead of appending to it, so any text built earlier by the other
-        ' verifiers is lost if they ran first. There is no Try, so network errors propagate.
+        ' verifiers is lost if they ran first. Network errors propagate.
         searchText = System.Text.Encoding.UTF8.GetString(resultBytes)
         '2021.4.22 eQSL メンバー検索 Use HttpPost                　End
 

@@ -54,8 +54,11 @@ Partial Public Class Form1
         prm.Add("User", Callsign)
 
         ' A network or HTTP error from UploadValues is not caught here and reaches the caller.
-        resbyte = client.UploadValues(url, prm)
-        client.Dispose()
+        Try
+            resbyte = client.UploadValues(url, prm)
+        Finally
+            client.Dispose()
+        End Try
         resstr = System.Text.Encoding.UTF8.GetString(resbyte)
 
         ' Without this marker the callsign counts as unregistered, and the output area grows by

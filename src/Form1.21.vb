@@ -78,11 +78,11 @@ Partial Public Class Form1
     End Structure
 
     ''' <summary>
-    ''' Used with WM_COPYDATA. The field order must match the Win32 COPYDATASTRUCT layout, and
-    ''' cbData is the size in bytes of the data lpData points to.
+    ''' Used with WM_COPYDATA. The field order and sizes must match the Win32 COPYDATASTRUCT layout
+    ''' (dwData is pointer-sized), and cbData is the size in bytes of the data lpData points to.
     ''' </summary>
     Public Structure COPYDATASTRUCT
-        Public dwData As Integer
+        Public dwData As IntPtr
         Public cbData As Integer
         Public lpData As String
     End Structure

@@ -285,6 +285,7 @@ Partial Public Class Form1
                     NewQTH = reader.GetString(25)
 
                 End While
+                reader.Close()
 
             Catch ex As Exception
                 SystemSounds.Exclamation.Play()
@@ -322,6 +323,7 @@ Partial Public Class Form1
                 Return String.Empty
             Finally
                 'データベースを閉じる
+                If command IsNot Nothing Then command.Dispose()
                 con.Close()
 
             End Try
@@ -370,6 +372,8 @@ Partial Public Class Form1
         If File.Exists(filePath) = False Then
             Return String.Empty
         End If
+        ' A log shorter than eight lines leaves no lines of an earlier read in the result.
+        Array.Clear(str, 0, n)
         ' FileShare.ReadWrite lets the log be read while the radio program still has it open for
         ' writing.
         Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
@@ -416,6 +420,7 @@ Partial Public Class Form1
         If File.Exists(filePath) = False Then
             Return String.Empty
         End If
+        Array.Clear(str, 0, n)
         Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             '#コードページを補完してから読み込む
             Dim enc As Encoding = Encoding.GetEncoding("shift_jis")
@@ -437,6 +442,7 @@ Partial Public Class Form1
         If File.Exists(filePath) = False Then
             Return String.Empty
         End If
+        Array.Clear(str, 0, n)
         Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             '#コードページを補完してから読み込む
             Dim enc As Encoding = Encoding.GetEncoding("shift_jis")
@@ -596,6 +602,7 @@ Partial Public Class Form1
         If File.Exists(filePath) = False Then
             Return String.Empty
         End If
+        Array.Clear(str, 0, n)
         Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             '#コードページを補完してから読み込む
             Dim enc As Encoding = Encoding.GetEncoding("shift_jis")

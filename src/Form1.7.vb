@@ -42,9 +42,9 @@ Partial Public Class Form1
             Label10.Text = "(JST)"
             JSTflag = True
             Dim UTCA As DateTime
-            ' An empty time box is left alone, because DateTime.Parse would throw on a date with
-            ' no time.
-            If Not TextBox3.Text = "" Then
+            ' An empty time box, or a date box that holds no date, is left alone, because
+            ' DateTime.Parse would throw.
+            If Not TextBox3.Text = "" And IsDate("20" & TextBox2.Text) Then
                 ' A time box in the form "HH:mm" has ":" at position 3, so five characters are
                 ' taken; otherwise only four, as in "H:mm".
                 If Mid(TextBox3.Text, 3, 1) = ":" Then
@@ -77,7 +77,7 @@ Partial Public Class Form1
             ' twice.
             If Mid(TextBox3.Text, 6, 1) = "J" Then
                 Dim UTCA As DateTime
-                If Not TextBox3.Text = "" Then
+                If Not TextBox3.Text = "" And IsDate("20" & TextBox2.Text) Then
                     If Mid(TextBox3.Text, 3, 1) = ":" Then
                         ' ToUniversalTime treats the Unspecified parsed value as local time.
                         UTCA = DateTime.Parse("20" & TextBox2.Text & " " & Mid(TextBox3.Text, 1, 5)).ToUniversalTime()

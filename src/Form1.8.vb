@@ -420,9 +420,9 @@ Partial Public Class Form1
         NewBAND = Adif1.band
         NewFREQ = Adif1.freq
 
-        ' This handler checks TextBox7, not TextBox6, before converting the frequency. The padding
-        ' and decimal-point rule is the same as in logANAmshv.
-        If TextBox7.BackColor = Color.Yellow Then
+        ' The padding and decimal-point rule is the same as in logANAmshv, and it applies only
+        ' while TextBox6 is yellow.
+        If TextBox6.BackColor = Color.Yellow Then
             If checkFcnv = True Then
                 Dim fa As Integer = Adif1.freq.Length
                 Select Case fa
@@ -520,7 +520,7 @@ Partial Public Class Form1
         TextBox4.Text = String.Empty
         TextBox5.Text = String.Empty
 
-        While k < (i - 1) And (TextBox4.Text = String.Empty Or TextBox5.Text = String.Empty)
+        While k < i And (TextBox4.Text = String.Empty Or TextBox5.Text = String.Empty)
 
             ' Lines of 66 characters or fewer are ignored.
             If Len(str(i - 1 - k)) > 66 Then

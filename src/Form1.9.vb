@@ -60,7 +60,7 @@ Partial Public Class Form1
             adifLine = adifLine & "<qth:" & Adif1.adif_qth.Length.ToString & ">" & Adif1.adif_qth & separator
         End If
         If (Adif1.adif_address <> "") Then
-            adifLine = adifLine & "<qth:" & Adif1.adif_address.Length.ToString & ">" & Adif1.adif_address & separator
+            adifLine = adifLine & "<address:" & Adif1.adif_address.Length.ToString & ">" & Adif1.adif_address & separator
         End If
 
         '一応既存のコメントとnotesをQSLメッセージとして保存

@@ -29,18 +29,27 @@ Partial Public Class Form2
         ' Try.
         _mainForm = CType(Owner, Form1)
 
+        ' Nothing is applied unless the counter and its figures are whole numbers and every letter
+        ' box holds its letter.
+        If Not Integer.TryParse(ComboBox1.Text, New Integer) Or Not Integer.TryParse(TextBox2.Text, New Integer) Or
+            {TextBox34, TextBox29, TextBox25, TextBox32, TextBox22, TextBox27, TextBox23, TextBox30, TextBox28, TextBox24,
+             TextBox31, TextBox20, TextBox21, TextBox33, TextBox37, TextBox36, TextBox35}.Any(Function(t) t.Text = "") Then
+            MsgBox("カウンターと桁数には数字を、各レターの欄には1文字を入れて下さい。" & vbCrLf & "正しく設定し直して下さい。")
+            Exit Sub
+        End If
+
         Dim MyCallGL() As String
         ' This is read before the split. Combo item i must line up with index i of every per-call
         ' list. Text that matches no item gives -1, which fails inside the Try.
         Dim selectedindex As Integer = ComboBox2.SelectedIndex
         Try
             ' The combo text must read "call _ grid _ location", split on " _ ". For example,
-            ' "CALL _ GRID _ LOC" gives three parts. With fewer parts, an index below throws and
+            ' "CALL _ GRID _ LOC" gives three parts. With fewer parts, the check below throws and
             ' the Catch shows the message.
             MyCallGL = Split(ComboBox2.Text, " _ ")
-            ' Fields assigned before a throwing line keep their new values, because Exit Sub does
-            ' not undo them. With only two parts, MyCall, MyGL and the four account values are
-            ' already replaced when index 2 fails.
+            ' Fewer than three parts, or text that matches no item, fails here, before any field
+            ' is assigned.
+            If MyCallGL.Length < 3 Or selectedindex < 0 Then Throw New IndexOutOfRangeException()
             _mainForm.MyCall = MyCallGL(0)
             _mainForm.MyGL = MyCallGL(1)
             _mainForm.eqslPswd = _mainForm.eqslPswdList(selectedindex)
@@ -90,7 +99,7 @@ Partial Public Class Form2
         _mainForm.checkRemarks1 = CheckBox2.Checked
         _mainForm.checkRemarks2 = CheckBox3.Checked
         _mainForm.preFix = TextBox1.Text
-        ' ComboBox1 and TextBox2 must hold integer text for these conversions.
+        ' ComboBox1 and TextBox2 hold integer text, checked at the start.
         _mainForm.figures = CInt(ComboBox1.Text)
         _mainForm.counter = Convert.ToInt32(TextBox2.Text)
 
@@ -342,8 +351,8 @@ Partial Public Class Form2
         _mainForm.tqslFolderPath = TextBox26.Text
         checkTqsl()
         _mainForm.set2ndLetterNif8J8N = CheckBox45.Checked
-        ' From here on, each letter box must hold at least one character, because Substring(0, 1)
-        ' throws on empty text. Only the first character is kept, so "abc" stores "a".
+        ' From here on, each letter box holds at least one character, checked at the start. Only
+        ' the first character is kept, so "abc" stores "a".
         _mainForm.noRecordIfThisSets = TextBox34.Text.Substring(0, 1)
 
         _mainForm.WeblogMembershipLetter = TextBox29.Text.Substring(0, 1)

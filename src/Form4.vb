@@ -14,8 +14,8 @@ Public Class Form4
     End Sub
 
     ''' <summary>
-    ''' _mainForm is assigned only in moveInsideDisplayArea. Load calls it first, so it is set by
-    ''' closing time. These are this dialog's own bounds, stored as strings.
+    ''' _mainForm is assigned in Load, so it is set by closing time. These are this dialog's own
+    ''' bounds, stored as strings.
     ''' </summary>
     Private Sub Form4_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         _mainForm.JTposLeft = Convert.ToString(Me.Left)
@@ -34,8 +34,8 @@ Public Class Form4
         TextBox2.Text = formOwner.DispHeight.ToString
         Me.Refresh()
 
-        ' Runs straight from Load and closes the dialog when done.
-        moveInsideDisplayArea()
+        ' The dialog stays open with these values: Button1 moves the window, Button2 closes.
+        _mainForm = formOwner
 
     End Sub
 

@@ -60,15 +60,19 @@ Public Class Form6
         Dim url6 As String = "https://www.eqsl.cc/Graphics/PlatinumMember.gif"
 
         ' The downloads run synchronously before Navigate, so the images exist when the page
-        ' loads. A failed DownloadFile throws, and the page and timer are then never started.
+        ' loads. A failed download leaves the images after it out; the page and timer still start.
         Dim myWebClient As New System.Net.WebClient
-        myWebClient.DownloadFile(url1, filename1)
-        myWebClient.DownloadFile(url2, filename2)
-        myWebClient.DownloadFile(url3, filename3)
-        myWebClient.DownloadFile(url4, filename4)
-        myWebClient.DownloadFile(url5, filename5)
-        myWebClient.DownloadFile(url6, filename6)
-        myWebClient.Dispose()
+        Try
+            myWebClient.DownloadFile(url1, filename1)
+            myWebClient.DownloadFile(url2, filename2)
+            myWebClient.DownloadFile(url3, filename3)
+            myWebClient.DownloadFile(url4, filename4)
+            myWebClient.DownloadFile(url5, filename5)
+            myWebClient.DownloadFile(url6, filename6)
+        Catch ex As System.Net.WebException
+        Finally
+            myWebClient.Dispose()
+        End Try
 
         WebBrowser1.Navigate(fileSpec)
 

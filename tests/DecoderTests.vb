@@ -79,7 +79,7 @@ Public Class DecoderTests
             Assert.Contains("<band:3>20m", log)
             Assert.Equal(1, Count(log, "<call:6>JA9NEW"))
             Assert.Equal(1, Count(log, "TNX FB QSO"))
-            Assert.Contains("TNX FB QSO <notes:11>via UDP bar <", log)
+            Assert.Contains("<comment:10>TNX FB QSO <notes:11>via UDP bar <", log)
         Finally
             Environment.SetEnvironmentVariable("TZ", Nothing)
             TimeZoneInfo.ClearCachedData()
@@ -160,7 +160,7 @@ Public Class DecoderTests
         Dim port = 23000 + New Random().Next(1000)
         Dim f = Start({"UdpPort=" & port}.Concat(Remarks).ToArray())
         Assert.Contains("Udp: O", f.GroupBox1.Text)
-        Dim text = "<adif_ver:5>3.1.0<eoh>" & Adif("JA9NEW", "120000")
+        Dim text = "<adif_ver:5>3.1.0<eoh>" & Adif("JA9NEW", "120000").Replace("<eor>", "<qth:5>Chiba <address:7>1-2-3 X <eor>")
         If wrapped Then text = "{""value"":""" & text.Replace("<eor>" & vbCrLf, "") & """}"
         Using u As New Net.Sockets.UdpClient()
             Dim b = System.Text.Encoding.UTF8.GetBytes(text)
@@ -174,22 +174,31 @@ Public Class DecoderTests
         ' One record for the QSO, each remark once.
         Assert.Equal(1, Count(log, "<call:6>JA9NEW"))
         Assert.Contains("<comment:10>TNX FB QSO <notes:11>via UDP bar <", log)
+        Assert.Contains("<qth:5>Chiba <address:7>1-2-3 X ", log)
     End Sub
     <Fact>
     Public Sub LinkWizardSetsTheChosenFoldersAndMarksTheLinks()
         Dim dir = NewFolder("dec-")
         NewHome(Station.Concat({"Decoder10Enable=False", "filePathJTAlertLogAdi=" & Path.Combine(dir, "log.adi"),
-                                "filePathMSHV2LogEdim=" & Path.Combine(dir, "mshvlog.edim")}).ToArray())
+                                "filePathMSHV2LogEdim=" & Path.Combine(dir, "mshvlog.edim"), "filePathWSJTLog=" & Path.Combine(dir, "WSJT.LOG")}).ToArray())
         Dim f As New Form1
         Run(Sub() f.Show())
         Assert.Contains("Al: X", f.GroupBox1.Text)
         File.WriteAllText(Path.Combine(dir, "log.adi"), "<eoh>" & vbCrLf & Adif("JA1OLD", "110000"))
         File.WriteAllText(Path.Combine(dir, "mshvlog.edim"), Edim("JA1OLD", "110000"))
-        ' The user links JTAlert (step 18) and MSHV2 (step 17), and leaves the others for later.
-        Pump(15000, Sub(d) d.AcceptButton.PerformClick(),
-             Function(m) If(m.StartsWith("'1") AndAlso Not (m.StartsWith("'17:") Or m.StartsWith("'18:")), DialogResult.Cancel, DialogResult.OK),
+        ' WSJT has written no QSO yet.
+        File.WriteAllText(Path.Combine(dir, "WSJT.LOG"), "")
+        ' The user links WSJT (step 12), MSHV2 (step 17) and JTAlert (step 18), and leaves the others for later.
+        Pump(15000, Sub(d) If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close(),
+             Function(m) If(m.StartsWith("'1") AndAlso Not (m.StartsWith("'12:") Or m.StartsWith("'17:") Or m.StartsWith("'18:")), DialogResult.Cancel, DialogResult.OK),
              Function() f.GroupBox1.Text.Contains("Al: O"))
+        Assert.Contains("JT: O", f.GroupBox1.Text)
         Assert.Contains("MSHV: X 2 , Al: O", f.GroupBox1.Text)
         Close(f)
+        ' The next start finds the links in the settings file, WSJT's still without a QSO.
+        Dim g As New Form1
+        Run(Sub() g.Show())
+        Assert.Contains("JT: O", g.GroupBox1.Text)
+        Close(g)
     End Sub
 End Class

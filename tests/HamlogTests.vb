@@ -53,7 +53,7 @@ Public Class HamlogTests
         Close(f)
         Dim lines = File.ReadAllLines(rec)
         Dim c = Commands(lines)
-        Assert.Equal(4, c.Count(Function(x) x = "115 0x01020000"))
+        Assert.Equal(3, c.Count(Function(x) x = "115 0x01020000"))
         Assert.Equal("8", lines.Last().Split("|"c)(14))
         Assert.Contains(shown, Function(t) t.StartsWith("エンティティサーチがタイムアウトです(300mS)"))
     End Sub

@@ -186,6 +186,12 @@ Public Class MainWindowTests
         Click(f.Label10)
         Assert.Equal("(UTC)", f.Label10.Text)
         Assert.Equal("23:30U", f.TextBox3.Text)
+        ' An empty date box leaves the time as it is, and the timer runs on.
+        f.TextBox2.Text = ""
+        Click(f.Label10)
+        Assert.Equal("(JST)", f.Label10.Text)
+        Assert.Equal("23:30U", f.TextBox3.Text)
+        Assert.True(f.Timer1.Enabled)
 
         For Each expected In {"(WebData)", "(Auto)", "(Hamlog)"}
             Click(f.Label15)

@@ -86,8 +86,18 @@ Public Class SetupTests
     Public Sub CancelLeavesTheSettingsAndABadCallsignChoiceKeepsTheDialogOpen()
         Dim f = Start("preFix=X-")
         Dim stayedOpen As Boolean = False
+        Dim lettersKeptOpen As Boolean = False
         Setup(f, {Sub(d)
+                      ' An empty counter and letter box: a message, and nothing is applied.
                       d.TextBox1.Text = "Y-"
+                      d.TextBox2.Text = ""
+                      d.TextBox34.Text = ""
+                      d.Button1.PerformClick()
+                  End Sub,
+                  Sub(d)
+                      lettersKeptOpen = d.Visible And f.preFix = "X-"
+                      d.TextBox2.Text = "0"
+                      d.TextBox34.Text = "N"
                       d.ComboBox2.Items.Clear()
                       d.Button1.PerformClick()
                   End Sub,
@@ -95,7 +105,9 @@ Public Class SetupTests
                       stayedOpen = d.Visible
                       d.Button5.PerformClick()
                   End Sub})
+        Assert.True(lettersKeptOpen)
         Assert.True(stayedOpen)
+        Assert.Contains(Messages, Function(m) m.StartsWith("カウンターと桁数には数字を"))
         Assert.Contains(Messages, Function(m) m.StartsWith("コールサインとグリッドロケータの設定が正しくありません。"))
         Assert.Equal("X-", f.preFix)
         Close(f)
@@ -232,7 +244,18 @@ Public Class SetupTests
 
     <Fact>
     Public Sub WindowOffTheScreenIsPulledBackByTheCheckDialog()
-        Dim f = Start("Left=5000", "Top=4000")
+        NewHome(Station.Concat({"Left=5000", "Top=4000"}).ToArray())
+        Dim f As New Form1
+        Dim shownLeft As String = ""
+        ' The dialog stays open with the old position, and the window stays there until the
+        ' dialog's button moves it.
+        Dim move As Action(Of Form) = Sub(d)
+                                          shownLeft = DirectCast(d, Form4).Label2.Text & " " & f.Left
+                                          DirectCast(d, Form4).Button1.PerformClick()
+                                      End Sub
+        Run(Sub() f.Show(), move)
+        Pump(3000, move)
+        Assert.Equal("5000 5000", shownLeft)
         Assert.InRange(f.Left, 0, Screen.PrimaryScreen.Bounds.Width - f.Width)
         Assert.InRange(f.Top, 0, Screen.PrimaryScreen.Bounds.Height - f.Height)
         Assert.Empty(Application.OpenForms.OfType(Of Form4)())

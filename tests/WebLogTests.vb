@@ -124,12 +124,33 @@ Public Class WebLogTests
     Public Sub LotwActivityCheckAndUploadThroughTqsl()
         web.Fill("lotw-user-activity.csv", "JA1ABC," & Recent & ",12:00:00" & vbLf)
         Dim f = Start("allowInternetAccess=True", "lotwCheckVerifyMembership=True", "lotwCheckUploadAsRequested=True",
-                      "lotwLastUploaded=1 Year", "tqslFolderPath=" & Path.Combine(web.Repo, "stubs", "tqsl"))
-        Assert.Equal("LL ", Resend(f))
+                      "lotwLastUploaded=1 Year", "tqslFolderPath=" & Path.Combine(web.Repo, "stubs", "tqsl"),
+                      "lotwLocation=Tokyo Home", "lotwLocationList=Tokyo Home")
+        ' The response window's badges cannot be fetched: it still shows the page and closes on its
+        ' own timer (a window left open is closed here after ten seconds).
+        Dim proxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Dim shown As Diagnostics.Stopwatch = Nothing
+        Dim stuck As Boolean = False
+        Try
+            f.Button3.PerformClick()
+            f.TextBox1.Text = "JA1ABC"
+            Run(Sub() f.Button1.PerformClick(),
+                Sub(d)
+                    If Not TypeOf d Is Form6 Then d.Close() : Return
+                    If shown Is Nothing Then shown = Diagnostics.Stopwatch.StartNew()
+                    If shown.ElapsedMilliseconds > 10000 Then stuck = True : d.Close()
+                End Sub)
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+        Assert.False(stuck)
+        Assert.Equal("LL ", f.TextBox10.Text)
         Assert.Contains("JA1ABC : Find callsign on LotwUserActivity.csv.", Page(f))
         Assert.Contains("Success to upload to LoTW.", Page(f))
         Dim folder = f.fOlderPathInidata.Replace("\", "/")
         Assert.Contains("Success(0)", File.ReadAllText(Path.Combine(folder, "ResultsErr.txt")))
+        Assert.Contains("station location Tokyo Home", File.ReadAllText(Path.Combine(folder, "ResultsErr.txt")))
         Assert.Contains("<call:6>JA1ABC", File.ReadAllText(Path.Combine(folder, "Upload.adi")))
         Close(f)
     End Sub

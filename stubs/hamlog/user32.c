@@ -23,7 +23,7 @@
 #define FIELDS 16
 
 typedef struct {
-    int32_t dwData;
+    intptr_t dwData;
     int32_t cbData;
     const char *lpData;
 } COPYDATASTRUCT;
