@@ -70,11 +70,14 @@ Public Class WebLogTests
         Me.web = web
     End Sub
 
-    ''' <summary>Sends the sample QSO to JA1ABC again (Resend), as the user does after Test.</summary>
-    Private Function Resend(f As Form1) As String
+    ''' <summary>
+    ''' Sends the sample QSO to JA1ABC again (Resend), as the user does after Test; handle answers
+    ''' the dialogs, by default closing all but the response window, which closes itself.
+    ''' </summary>
+    Private Function Resend(f As Form1, Optional handle As Action(Of Form) = Nothing) As String
         f.Button3.PerformClick()
         f.TextBox1.Text = "JA1ABC"
-        Run(Sub() f.Button1.PerformClick(), Sub(d) If Not TypeOf d Is Form6 Then d.Close())
+        Run(Sub() f.Button1.PerformClick(), If(handle, Sub(d) If Not TypeOf d Is Form6 Then d.Close()))
         Return f.TextBox10.Text
     End Function
 
@@ -132,20 +135,18 @@ Public Class WebLogTests
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
         Dim shown As Diagnostics.Stopwatch = Nothing
         Dim stuck As Boolean = False
+        Dim letters As String
         Try
-            f.Button3.PerformClick()
-            f.TextBox1.Text = "JA1ABC"
-            Run(Sub() f.Button1.PerformClick(),
-                Sub(d)
-                    If Not TypeOf d Is Form6 Then d.Close() : Return
-                    If shown Is Nothing Then shown = Diagnostics.Stopwatch.StartNew()
-                    If shown.ElapsedMilliseconds > 10000 Then stuck = True : d.Close()
-                End Sub)
+            letters = Resend(f, Sub(d)
+                                    If Not TypeOf d Is Form6 Then d.Close() : Return
+                                    If shown Is Nothing Then shown = Diagnostics.Stopwatch.StartNew()
+                                    If shown.ElapsedMilliseconds > 10000 Then stuck = True : d.Close()
+                                End Sub)
         Finally
             Net.WebRequest.DefaultWebProxy = proxy
         End Try
         Assert.False(stuck)
-        Assert.Equal("LL ", f.TextBox10.Text)
+        Assert.Equal("LL ", letters)
         Assert.Contains("JA1ABC : Find callsign on LotwUserActivity.csv.", Page(f))
         Assert.Contains("Success to upload to LoTW.", Page(f))
         Dim folder = f.fOlderPathInidata.Replace("\", "/")
