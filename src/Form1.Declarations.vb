@@ -5,7 +5,7 @@ Imports System.Text
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    '   HAMLOG インターフェース (THW_NAME, THW_DUP, THW_Get_CALL は Form1.18.vb, THW_QSL, THW_QTH, THW_Get_REMARKS2 は Form1.4.vb)
+    '   HAMLOG インターフェース (THW_NAME, THW_DUP, THW_Get_CALL は Form1.WSJT.vb, THW_QSL, THW_QTH, THW_Get_REMARKS2 は Form1.Readers.vb)
     Public Const THW_REMARKS1 As Integer = 13
     Public Const THW_REMARKS2 As Integer = 14
     Public Const THW_ALL As Integer = 15
