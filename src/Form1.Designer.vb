@@ -86,7 +86,7 @@ Partial Public Class Form1
         Me.Label1.Location = New System.Drawing.Point(420, 0)
         Me.Label1.Name = "Label1"
         Me.Label1.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label1.Size = New System.Drawing.Size(77, THW_QTH)
+        Me.Label1.Size = New System.Drawing.Size(77, 12)
         Me.Label1.TabIndex = 24
         Me.Label1.Text = "Ver.20xx.xx.xx"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -94,7 +94,7 @@ Partial Public Class Form1
         'CheckBox10
         '
         Me.CheckBox10.AutoSize = True
-        Me.CheckBox10.Location = New System.Drawing.Point(60, THW_REMARKS2)
+        Me.CheckBox10.Location = New System.Drawing.Point(60, 14)
         Me.CheckBox10.Name = "CheckBox10"
         Me.CheckBox10.Size = New System.Drawing.Size(39, 16)
         Me.CheckBox10.TabIndex = 39
@@ -140,7 +140,7 @@ Partial Public Class Form1
         Me.GroupBox1.Controls.Add(Me.TextBox6)
         Me.GroupBox1.Controls.Add(Me.TextBox7)
         Me.GroupBox1.Controls.Add(Me.CheckBox5)
-        Me.GroupBox1.Location = New System.Drawing.Point(THW_QTH, THW_ALL)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 15)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(485, 165)
         Me.GroupBox1.TabIndex = 25
@@ -152,7 +152,7 @@ Partial Public Class Form1
         Me.Label16.AutoSize = True
         Me.Label16.Location = New System.Drawing.Point(245, 54)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(51, THW_QTH)
+        Me.Label16.Size = New System.Drawing.Size(51, 12)
         Me.Label16.TabIndex = 48
         Me.Label16.Text = "(Hamlog)"
         '
@@ -161,7 +161,7 @@ Partial Public Class Form1
         Me.Label15.AutoSize = True
         Me.Label15.Location = New System.Drawing.Point(56, 54)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(51, THW_QTH)
+        Me.Label15.Size = New System.Drawing.Size(51, 12)
         Me.Label15.TabIndex = 47
         Me.Label15.Text = "(Hamlog)"
         '
@@ -171,7 +171,7 @@ Partial Public Class Form1
         Me.Label14.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.Label14.Location = New System.Drawing.Point(6, 92)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(28, THW_QTH)
+        Me.Label14.Size = New System.Drawing.Size(28, 12)
         Me.Label14.TabIndex = 46
         Me.Label14.Text = "Taro"
         '
@@ -181,7 +181,7 @@ Partial Public Class Form1
         Me.ComboBox2.Location = New System.Drawing.Point(248, 122)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(230, 20)
-        Me.ComboBox2.TabIndex = THW_QTH
+        Me.ComboBox2.TabIndex = 12
         '
         'ComboBox1
         '
@@ -189,7 +189,7 @@ Partial Public Class Form1
         Me.ComboBox1.Location = New System.Drawing.Point(6, 122)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(230, 20)
-        Me.ComboBox1.TabIndex = THW_NAME
+        Me.ComboBox1.TabIndex = 11
         '
         'CheckBox13
         '
@@ -227,7 +227,7 @@ Partial Public Class Form1
         Me.Label12.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.Label12.Location = New System.Drawing.Point(249, 145)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(51, THW_QTH)
+        Me.Label12.Size = New System.Drawing.Size(51, 12)
         Me.Label12.TabIndex = 42
         Me.Label12.Text = "Log Data"
         '
@@ -237,7 +237,7 @@ Partial Public Class Form1
         Me.Label11.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.Label11.Location = New System.Drawing.Point(7, 145)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(51, THW_QTH)
+        Me.Label11.Size = New System.Drawing.Size(51, 12)
         Me.Label11.TabIndex = 41
         Me.Label11.Text = "Log Data"
         '
@@ -245,9 +245,9 @@ Partial Public Class Form1
         '
         Me.Label9.AutoSize = True
         Me.Label9.BackColor = System.Drawing.SystemColors.ActiveBorder
-        Me.Label9.Location = New System.Drawing.Point(THW_Get_REMARKS1, 92)
+        Me.Label9.Location = New System.Drawing.Point(113, 92)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(79, THW_QTH)
+        Me.Label9.Size = New System.Drawing.Size(79, 12)
         Me.Label9.TabIndex = 40
         Me.Label9.Text = "Az=359 100km"
         '
@@ -256,14 +256,14 @@ Partial Public Class Form1
         Me.Label7.AutoSize = True
         Me.Label7.Location = New System.Drawing.Point(338, 16)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(32, THW_QTH)
+        Me.Label7.Size = New System.Drawing.Size(32, 12)
         Me.Label7.TabIndex = 38
         Me.Label7.Text = "Mode"
         '
         'CheckBox9
         '
         Me.CheckBox9.AutoSize = True
-        Me.CheckBox9.Location = New System.Drawing.Point(327, THW_Get_MODE)
+        Me.CheckBox9.Location = New System.Drawing.Point(327, 107)
         Me.CheckBox9.Name = "CheckBox9"
         Me.CheckBox9.Size = New System.Drawing.Size(75, 16)
         Me.CheckBox9.TabIndex = 36
@@ -273,7 +273,7 @@ Partial Public Class Form1
         'CheckBox8
         '
         Me.CheckBox8.AutoSize = True
-        Me.CheckBox8.Location = New System.Drawing.Point(88, THW_Get_MODE)
+        Me.CheckBox8.Location = New System.Drawing.Point(88, 107)
         Me.CheckBox8.Name = "CheckBox8"
         Me.CheckBox8.Size = New System.Drawing.Size(75, 16)
         Me.CheckBox8.TabIndex = 35
@@ -302,16 +302,16 @@ Partial Public Class Form1
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(THW_Get_QTH, 70)
+        Me.TextBox12.Location = New System.Drawing.Point(112, 70)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(366, 19)
-        Me.TextBox12.TabIndex = THW_QSL
+        Me.TextBox12.TabIndex = 10
         '
         'TextBox11
         '
         Me.TextBox11.Location = New System.Drawing.Point(6, 70)
         Me.TextBox11.Name = "TextBox11"
-        Me.TextBox11.Size = New System.Drawing.Size(THW_Get_CALL, 19)
+        Me.TextBox11.Size = New System.Drawing.Size(100, 19)
         Me.TextBox11.TabIndex = 9
         '
         'TextBox10
@@ -325,25 +325,25 @@ Partial Public Class Form1
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(126, THW_ALL)
+        Me.Label10.Location = New System.Drawing.Point(126, 15)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(36, THW_QTH)
+        Me.Label10.Size = New System.Drawing.Size(36, 12)
         Me.Label10.TabIndex = 21
         Me.Label10.Text = "(UTC)"
         '
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(240, THW_ALL)
+        Me.Label6.Location = New System.Drawing.Point(240, 15)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(20, THW_QTH)
+        Me.Label6.Size = New System.Drawing.Size(20, 12)
         Me.Label6.TabIndex = 20
         Me.Label6.Text = "My"
         '
         'CheckBox4
         '
         Me.CheckBox4.AutoSize = True
-        Me.CheckBox4.Location = New System.Drawing.Point(274, THW_REMARKS2)
+        Me.CheckBox4.Location = New System.Drawing.Point(274, 14)
         Me.CheckBox4.Name = "CheckBox4"
         Me.CheckBox4.Size = New System.Drawing.Size(47, 16)
         Me.CheckBox4.TabIndex = 19
@@ -361,10 +361,10 @@ Partial Public Class Form1
         'Label8
         '
         Me.Label8.AutoSize = True
-        Me.Label8.Location = New System.Drawing.Point(405, THW_ALL)
+        Me.Label8.Location = New System.Drawing.Point(405, 15)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(19, THW_QTH)
-        Me.Label8.TabIndex = THW_ALL
+        Me.Label8.Size = New System.Drawing.Size(19, 12)
+        Me.Label8.TabIndex = 15
         Me.Label8.Text = "GL"
         '
         'TextBox2
@@ -386,10 +386,10 @@ Partial Public Class Form1
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(203, THW_ALL)
+        Me.Label5.Location = New System.Drawing.Point(203, 15)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(22, THW_QTH)
-        Me.Label5.TabIndex = THW_NAME
+        Me.Label5.Size = New System.Drawing.Size(22, 12)
+        Me.Label5.TabIndex = 11
         Me.Label5.Text = "His"
         '
         'TextBox3
@@ -403,10 +403,10 @@ Partial Public Class Form1
         'Label4
         '
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(158, THW_ALL)
+        Me.Label4.Location = New System.Drawing.Point(158, 15)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(30, THW_QTH)
-        Me.Label4.TabIndex = THW_QSL
+        Me.Label4.Size = New System.Drawing.Size(30, 12)
+        Me.Label4.TabIndex = 10
         Me.Label4.Text = "Time"
         '
         'TextBox4
@@ -420,9 +420,9 @@ Partial Public Class Form1
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(98, THW_ALL)
+        Me.Label3.Location = New System.Drawing.Point(98, 15)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(29, THW_QTH)
+        Me.Label3.Size = New System.Drawing.Size(29, 12)
         Me.Label3.TabIndex = 9
         Me.Label3.Text = "Date"
         '
@@ -437,9 +437,9 @@ Partial Public Class Form1
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(8, THW_ALL)
+        Me.Label2.Location = New System.Drawing.Point(8, 15)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(46, THW_QTH)
+        Me.Label2.Size = New System.Drawing.Size(46, 12)
         Me.Label2.TabIndex = 8
         Me.Label2.Text = "His Call"
         '
@@ -462,7 +462,7 @@ Partial Public Class Form1
         'CheckBox5
         '
         Me.CheckBox5.AutoSize = True
-        Me.CheckBox5.Location = New System.Drawing.Point(439, THW_REMARKS2)
+        Me.CheckBox5.Location = New System.Drawing.Point(439, 14)
         Me.CheckBox5.Name = "CheckBox5"
         Me.CheckBox5.Size = New System.Drawing.Size(45, 16)
         Me.CheckBox5.TabIndex = 32
@@ -472,7 +472,7 @@ Partial Public Class Form1
         'CheckBox3
         '
         Me.CheckBox3.AutoSize = True
-        Me.CheckBox3.Location = New System.Drawing.Point(THW_Get_DX, 22)
+        Me.CheckBox3.Location = New System.Drawing.Point(108, 22)
         Me.CheckBox3.Name = "CheckBox3"
         Me.CheckBox3.Size = New System.Drawing.Size(78, 16)
         Me.CheckBox3.TabIndex = 2
@@ -482,7 +482,7 @@ Partial Public Class Form1
         'Button1
         '
         Me.Button1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Button1.Location = New System.Drawing.Point(206, THW_REMARKS2)
+        Me.Button1.Location = New System.Drawing.Point(206, 14)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(80, 25)
         Me.Button1.TabIndex = 3
@@ -524,7 +524,7 @@ Partial Public Class Form1
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(6, THW_DUP)
+        Me.Button2.Location = New System.Drawing.Point(6, 17)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(50, 25)
         Me.Button2.TabIndex = 0
@@ -533,7 +533,7 @@ Partial Public Class Form1
         '
         'Button4
         '
-        Me.Button4.Location = New System.Drawing.Point(120, THW_DUP)
+        Me.Button4.Location = New System.Drawing.Point(120, 17)
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(50, 25)
         Me.Button4.TabIndex = 2
@@ -545,7 +545,7 @@ Partial Public Class Form1
         Me.GroupBox3.Controls.Add(Me.Button3)
         Me.GroupBox3.Controls.Add(Me.Button4)
         Me.GroupBox3.Controls.Add(Me.Button2)
-        Me.GroupBox3.Location = New System.Drawing.Point(THW_QTH, 183)
+        Me.GroupBox3.Location = New System.Drawing.Point(12, 183)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(180, 47)
         Me.GroupBox3.TabIndex = 27
@@ -554,7 +554,7 @@ Partial Public Class Form1
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(63, THW_DUP)
+        Me.Button3.Location = New System.Drawing.Point(63, 17)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(50, 25)
         Me.Button3.TabIndex = 1
@@ -634,7 +634,7 @@ Partial Public Class Form1
         Me.Label13.Location = New System.Drawing.Point(26, 0)
         Me.Label13.Name = "Label13"
         Me.Label13.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label13.Size = New System.Drawing.Size(250, THW_QTH)
+        Me.Label13.Size = New System.Drawing.Size(250, 12)
         Me.Label13.TabIndex = 28
         Me.Label13.Text = "Upload (eQSL:X  LoTW:X  ClubLog:X  HRDLog:X)"
         Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -258,9 +258,9 @@ Partial Public Class Form1
                         If CaFlag = "+" Or CaFlag = "-" Then
                             ' The "000" padding keeps Substring from throwing when the text is
                             ' short. Example: a TimeSpan text of 12:34:56.1500000 becomes
-                            ' 12:34:56.15 (THW_NAME is 11), and an elapsed time of 0.5 becomes
+                            ' 12:34:56.15, and an elapsed time of 0.5 becomes
                             ' 0.50.
-                            AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + (clockAdjTimeSpan.ToString() + "000").Substring(0, THW_NAME) + " " + DTsignHead + dtave.ToString("F1") + " " + "hqx" + "  " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
+                            AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + (clockAdjTimeSpan.ToString() + "000").Substring(0, 11) + " " + DTsignHead + dtave.ToString("F1") + " " + "hqx" + "  " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
                         Else
                             AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + "--:--:--.--" + " " + DTsignHead + dtave.ToString("F1") + " " + "hqx" + "  " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
                         End If
@@ -671,7 +671,7 @@ Partial Public Class Form1
                         End If
                         '調整が不要な場合は時刻表示対象を"-"と置き換え一度表示すませる。
                         If CaFlag = "+" Or CaFlag = "-" Then
-                            AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + (clockAdjTimeSpan.ToString() + "000").Substring(0, THW_NAME) + " " + DTsignHead + dtave.ToString("F1") + " " + "jt65" + " " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
+                            AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + (clockAdjTimeSpan.ToString() + "000").Substring(0, 11) + " " + DTsignHead + dtave.ToString("F1") + " " + "jt65" + " " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
                         Else
                             AdjTime = Ncounter.ToString("D3") + " " + Convert.ToInt32(divs).ToString("D3") + " " + CaFlag + " " + d.ToString("HH:mm:ss.ff") + " " + "--:--:--.--" + " " + DTsignHead + dtave.ToString("F1") + " " + "jt65" + " " + sign + dtt + " " + (elapsTimeMs + "000").Substring(0, 4) + " " + bufArray(bufCount - 1) + vbCrLf
                         End If

@@ -161,8 +161,8 @@ Partial Public Class Form1
             str = s.Split(sp)
             clearAdif1()
 
-            Dim Arr1(THW_DUP - 1) As String
-            Dim Arr2(THW_DUP - 1) As String
+            Dim Arr1(16) As String
+            Dim Arr2(16) As String
             Dim num As Integer
             Dim li, tmp1, tmp3, tmp4 As String
             Dim sp2 As String = ">"

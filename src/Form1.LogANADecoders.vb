@@ -172,11 +172,11 @@ Partial Public Class Form1
 
         result = s.Split(ss)
         ' The record is split on ";". The fields are: 0 start date, 1 start time, 2 end date, 3
-        ' end time, 4 call, 5 mode, 6 report sent, 7 report received, 8 grid, 9 band, THW_QSL
-        ' frequency, THW_NAME comment and QSL message, THW_QTH propagation mode. The input needs
+        ' end time, 4 call, 5 mode, 6 report sent, 7 report received, 8 grid, 9 band, 10
+        ' frequency, 11 comment and QSL message, 12 propagation mode. The input needs
         ' at least as many fields as the highest index used here. The array from Split replaces
         ' the one declared above.
-        Adif1.setAdif(result(4), result(0), result(2), result(1), result(3), result(6), result(7), result(9), result(THW_QSL), result(5), "", result(8), "", "", "", result(THW_NAME), "", result(THW_NAME), result(THW_QTH), "", "", "", "", "", "", "", "")
+        Adif1.setAdif(result(4), result(0), result(2), result(1), result(3), result(6), result(7), result(9), result(10), result(5), "", result(8), "", "", "", result(11), "", result(11), result(12), "", "", "", "", "", "", "", "")
         Adif1.HisCall = result(4)
         Adif1.qso_date = result(0)
         Adif1.qso_date_off = result(2)
@@ -185,7 +185,7 @@ Partial Public Class Form1
         Adif1.rst_sent = result(6)
         Adif1.rst_rcvd = result(7)
         Adif1.band = result(9)
-        Adif1.freq = result(THW_QSL)
+        Adif1.freq = result(10)
         Adif1.mode = result(5)
         Adif1.submode = ""
         Adif1.gridsqure = result(8)
@@ -193,10 +193,10 @@ Partial Public Class Form1
         Adif1.name = ""
         Adif1.adif_qth = ""
         Adif1.adif_address = ""
-        Adif1.comment = result(THW_NAME)
+        Adif1.comment = result(11)
         Adif1.notes = ""
-        Adif1.qslmsg = result(THW_NAME)
-        Adif1.prop_mode = result(THW_QTH)
+        Adif1.qslmsg = result(11)
+        Adif1.prop_mode = result(12)
         Adif1.tx_pwr = ""
         Adif1.adif_operator = ""
         Adif1.station_callsign = ""
@@ -263,21 +263,21 @@ Partial Public Class Form1
             ' not listed gives an empty mode. This only applies while TextBox7 is yellow.
             ' Otherwise NewMODE keeps the raw code.
             Select Case Adif1.mode
-                Case THW_QSL
+                Case 10
                     NewMODE = "JTMS"
-                Case THW_NAME
+                Case 11
                     NewMODE = "FSK441"
-                Case THW_QTH
+                Case 12
                     NewMODE = "ISCAT-A"
-                Case THW_REMARKS1
+                Case 13
                     NewMODE = "ISCAT-B"
-                Case THW_REMARKS2
+                Case 14
                     NewMODE = "JT6M"
-                Case THW_ALL
+                Case 15
                     NewMODE = "FSK315"
-                Case THW_DUP
+                Case 17
                     NewMODE = "MSK144"
-                Case THW_SAVE
+                Case 18
                     NewMODE = "JT65A"
                 Case 19
                     NewMODE = "JT65B"
@@ -370,7 +370,7 @@ Partial Public Class Form1
         Adif1.hrdlog_qsl_sent = ""
 
         result = s.Split(ss)
-        Adif1.setAdif(result(4), result(0), result(2), result(1), result(3), result(6), result(7), result(9), result(THW_QSL), result(5), "", result(8), "", "", "", result(THW_NAME), "", result(THW_NAME), result(THW_QTH), "", "", "", "", "", "", "", "")
+        Adif1.setAdif(result(4), result(0), result(2), result(1), result(3), result(6), result(7), result(9), result(10), result(5), "", result(8), "", "", "", result(11), "", result(11), result(12), "", "", "", "", "", "", "", "")
         Adif1.HisCall = result(4)
         Adif1.qso_date = result(0)
         Adif1.qso_date_off = result(2)
@@ -379,7 +379,7 @@ Partial Public Class Form1
         Adif1.rst_sent = result(6)
         Adif1.rst_rcvd = result(7)
         Adif1.band = result(9)
-        Adif1.freq = result(THW_QSL)
+        Adif1.freq = result(10)
         Adif1.mode = result(5)
         Adif1.submode = ""
         Adif1.gridsqure = result(8)
@@ -387,10 +387,10 @@ Partial Public Class Form1
         Adif1.name = ""
         Adif1.adif_qth = ""
         Adif1.adif_address = ""
-        Adif1.comment = result(THW_NAME)
+        Adif1.comment = result(11)
         Adif1.notes = ""
-        Adif1.qslmsg = result(THW_NAME)
-        Adif1.prop_mode = result(THW_QTH)
+        Adif1.qslmsg = result(11)
+        Adif1.prop_mode = result(12)
         Adif1.tx_pwr = ""
         Adif1.adif_operator = ""
         Adif1.station_callsign = ""
@@ -449,21 +449,21 @@ Partial Public Class Form1
         ' mode here.
         If TextBox7.BackColor = Color.Yellow Then
             Select Case Adif1.mode
-                Case THW_QSL
+                Case 10
                     NewMODE = "JTMS"
-                Case THW_NAME
+                Case 11
                     NewMODE = "FSK441"
-                Case THW_QTH
+                Case 12
                     NewMODE = "ISCAT-A"
-                Case THW_REMARKS1
+                Case 13
                     NewMODE = "ISCAT-B"
-                Case THW_REMARKS2
+                Case 14
                     NewMODE = "JT6M"
-                Case THW_ALL
+                Case 15
                     NewMODE = "FSK315"
-                Case THW_DUP
+                Case 17
                     NewMODE = "MSK144"
-                Case THW_SAVE
+                Case 18
                     NewMODE = "JT65A"
                 Case 19
                     NewMODE = "JT65B"
@@ -525,10 +525,10 @@ Partial Public Class Form1
             ' Lines of 66 characters or fewer are ignored.
             If Len(str(i - 1 - k)) > 66 Then
 
-                If Mid(str(i - 1 - k), THW_REMARKS2, 1) <> "/" Then
+                If Mid(str(i - 1 - k), 14, 1) <> "/" Then
                     ' Our own transmission addressed to the call in TextBox1 holds the report we
                     ' sent.
-                    If Mid(str(i - 1 - k), 9, THW_REMARKS1) = "Transmitting:" Then
+                    If Mid(str(i - 1 - k), 9, 13) = "Transmitting:" Then
                         If Mid(str(i - 1 - k), 31, 2) = "RO" Then
                             TextBox4.Text = "O"
                             timeSet(str(i - 1 - k))

@@ -127,10 +127,10 @@ Partial Public Class Form1
         Dim ALLTXTBuff() As String = New String(256) {}
         Dim MSHVLogLenBuff As String
         Dim MSHVLogLenBuff2 As String
-        Dim postMessage() As String = New String(THW_DUP - 1) {}   '切り分けた電文の格納用配列
-        Dim statData() As String = New String(THW_DUP - 1) {}      '切り分けたstat部の格納用配列
-        Dim nullArray() As String = New String(THW_DUP - 1) {}
-        Dim workData() As String = New String(THW_DUP - 1) {}
+        Dim postMessage() As String = New String(16) {}   '切り分けた電文の格納用配列
+        Dim statData() As String = New String(16) {}      '切り分けたstat部の格納用配列
+        Dim nullArray() As String = New String(16) {}
+        Dim workData() As String = New String(16) {}
         Dim elapsedMs As String = " "
         Dim elapsedTime As TimeSpan
         Dim dtsSub As TimeSpan
@@ -354,7 +354,7 @@ Partial Public Class Form1
                         ' sequence number, sample count, flag, local time, set time, average, DT,
                         ' milliseconds, then the source line.
                         If jtOnoff = "+" Or jtOnoff = "-" Then
-                            outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " " & (elapsedTime.ToString & "000").Substring(0, THW_NAME) & " " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
+                            outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " " & (elapsedTime.ToString & "000").Substring(0, 11) & " " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
                         Else
                             outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " --:--:--.-- " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
                         End If
@@ -553,10 +553,10 @@ Partial Public Class Form1
         Dim ALLTXTBuff() As String = New String(256) {}
         Dim MSHVStatLenBuff As String
         Dim MSHVStatLenBuff2 As String
-        Dim postMessage() As String = New String(THW_DUP - 1) {}   '切り分けた電文の格納用配列
-        Dim statData() As String = New String(THW_DUP - 1) {}      '切り分けたstat部の格納用配列
-        Dim nullArray() As String = New String(THW_DUP - 1) {}
-        Dim workData() As String = New String(THW_DUP - 1) {}
+        Dim postMessage() As String = New String(16) {}   '切り分けた電文の格納用配列
+        Dim statData() As String = New String(16) {}      '切り分けたstat部の格納用配列
+        Dim nullArray() As String = New String(16) {}
+        Dim workData() As String = New String(16) {}
         Dim elapsedMs As String = " "
         Dim elapsedTime As TimeSpan
         Dim dtsSub As TimeSpan
@@ -718,7 +718,7 @@ Partial Public Class Form1
                             End If
                         End If
                         If jtOnoff = "+" Or jtOnoff = "-" Then
-                            outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " " & (elapsedTime.ToString & "000").Substring(0, THW_NAME) & " " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
+                            outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " " & (elapsedTime.ToString & "000").Substring(0, 11) & " " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
                         Else
                             outputDT = Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & jtOnoff & " " & DTtime.ToString("HH:mm:ss.ff") & " --:--:--.-- " & dtsub2 & dtave.ToString("F1") & " jt-x " & dtsum2 & dtBuff3 & " " & (elapsedMs & "000").Substring(0, 4) & " " & MSHVLogAll & vbNewLine
                         End If

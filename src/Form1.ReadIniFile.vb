@@ -13,7 +13,7 @@ Partial Public Class Form1
         Dim sr As StreamReader = Nothing
         Dim buf As String
         ' The initial size has no effect, because Split replaces the array on every line.
-        Dim arTextLine(THW_DUP - 1) As String
+        Dim arTextLine(16) As String
         Dim spText As String = "="
         Dim i As Integer
 
@@ -757,7 +757,7 @@ Partial Public Class Form1
                             End With
 
                         Case "Remarks1ExtList"
-                            Remarks1ExtList = Split(arTextLine(1), ",", THW_QSL)
+                            Remarks1ExtList = Split(arTextLine(1), ",", 10)
 
                             ComboBox1.Items.Clear()
                             With ComboBox1
@@ -831,7 +831,7 @@ Partial Public Class Form1
                             Dim tmp_var_TextLine() As String
                             Dim tmp_Array() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", THW_QSL)
+                            tmp_var_TextLine = Split(arTextLine(1), ",", 10)
                             For i = 0 To 9
                                 ' Decode it.
                                 tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))
@@ -898,7 +898,7 @@ Partial Public Class Form1
                             End With
 
                         Case "Remarks2ExtList"
-                            Remarks2ExtList = Split(arTextLine(1), ",", THW_QSL)
+                            Remarks2ExtList = Split(arTextLine(1), ",", 10)
 
                             ComboBox2.Items.Clear()
                             With ComboBox2
@@ -965,7 +965,7 @@ Partial Public Class Form1
                             Dim tmp_var_TextLine() As String
                             Dim tmp_Array() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", THW_QSL)
+                            tmp_var_TextLine = Split(arTextLine(1), ",", 10)
                             For i = 0 To 9
                                 ' Decode it.
                                 tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))

@@ -39,7 +39,7 @@ Partial Public Class Form1
     Public Const THW_QSL As Integer = 10
     Public Const THW_QTH As Integer = 12
 
-    Public Const THW_Get_REMARKS2 As Integer = 122 - 8 '2022.12.11Add　114
+    Public Const THW_Get_REMARKS2 As Integer = 114 '2022.12.11Add
     ''' <summary>
     ''' Maps the whole-MHz part before the first "." to a band by exact string match. For example,
     ''' "14.074" gives "20m" and "3.573" gives "80m". Any other prefix gives "", including one with
@@ -192,7 +192,6 @@ Partial Public Class Form1
             Return String.Empty
         End If
         Dim frq As String
-        Dim mhz As Integer
         Dim additional As Integer
         Dim newFreqStr As String
         Dim command As SQLiteCommand
@@ -231,10 +230,9 @@ Partial Public Class Form1
                     NewQSO_DATE4 = Mid(reader.GetString(6), 1, 8)
                     NewTIME_ON4 = Mid(reader.GetString(6), 9, 4)
                     NewCALL4 = reader.GetString(3)
-                    ' THW_NAME and THW_QTH are used as positions in the select list above, where
-                    ' 11 and 12 are sent and rcvd. Reordering that list changes what they read.
-                    NewRST_SENT = reader.GetString(THW_NAME)
-                    NewRST_RCVD = reader.GetString(THW_QTH)
+                    ' 11 and 12 are sent and rcvd in the select list above.
+                    NewRST_SENT = reader.GetString(11)
+                    NewRST_RCVD = reader.GetString(12)
                     ' Frequency and mode are read only while their text boxes are yellow;
                     ' otherwise NewFREQ and NewMODE keep their previous values.
                     If TextBox6.BackColor = Color.Yellow Then
@@ -274,8 +272,8 @@ Partial Public Class Form1
                     NewBAND = reader.GetString(9)
 
                     If TextBox7.BackColor = Color.Yellow Then
-                        ' THW_QSL (10) is the mode column in this select list.
-                        NewMODE = reader.GetString(THW_QSL)
+                        ' 10 is the mode column in this select list.
+                        NewMODE = reader.GetString(10)
                     End If
 
                     NewGRID = reader.GetString(5)
@@ -540,7 +538,6 @@ Partial Public Class Form1
     Private Function GetMSHVmultiThread(filePath As String, n As Integer, ml As Integer) As String()
         Dim i As Integer
         Dim s(0 To 8) As String
-        Dim str As String
         If File.Exists(filePath) = False Then
             Throw New FileNotFoundException("ファイルがありません", filePath)
         End If

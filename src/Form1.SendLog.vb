@@ -74,19 +74,12 @@ Partial Public Class Form1
         Dim vr As Integer
         Dim hWnd As Integer
         Dim cpyDt As COPYDATASTRUCT
-        Dim cmdLine As String
         Dim hStatus As Integer = 0
-        ' These are single bits of the save-box status word. Each hXX below is the 16-bit
-        ' complement of one of them, e.g. FFF7 is FFFF with 0008 cleared.
-        Dim h52 As Integer = Convert.ToInt32("0008", 16)
-        Dim h53 As Integer = Convert.ToInt32("0010", 16)
-        Dim h46 As Integer = Convert.ToInt32("0020", 16)
-        Dim h47 As Integer = Convert.ToInt32("0040", 16)
-
-        Dim hF7 As Integer = Convert.ToInt32("FFF7", 16)
-        Dim hEF As Integer = Convert.ToInt32("FFEF", 16)
-        Dim hDF As Integer = Convert.ToInt32("FFDF", 16)
-        Dim hBF As Integer = Convert.ToInt32("FFBF", 16)
+        ' These are single bits of the save-box status word: DX, CQ, "1" and "2".
+        Dim statusDX As Integer = Convert.ToInt32("0008", 16)
+        Dim statusCQ As Integer = Convert.ToInt32("0010", 16)
+        Dim status1 As Integer = Convert.ToInt32("0020", 16)
+        Dim status2 As Integer = Convert.ToInt32("0040", 16)
 
         Dim sStr As String
         Dim tryCount As Integer
@@ -129,16 +122,16 @@ Partial Public Class Form1
             ' CheckBox10 to CheckBox13 map to bits 0x0008, 0x0010, 0x0020 and 0x0040 of the
             ' status word.
             If CheckBox10.Checked Then
-                hStatus = hStatus Or h52
+                hStatus = hStatus Or statusDX
             End If
             If CheckBox11.Checked Then
-                hStatus = hStatus Or h53
+                hStatus = hStatus Or statusCQ
             End If
             If CheckBox12.Checked Then
-                hStatus = hStatus Or h46
+                hStatus = hStatus Or status1
             End If
             If CheckBox13.Checked Then
-                hStatus = hStatus Or h47
+                hStatus = hStatus Or status2
             End If
         End If
 
@@ -222,7 +215,7 @@ Partial Public Class Form1
                 QTH = "****"
                 Dim f7 As New Form7
                 f7.Button1.Enabled = False
-                ' Runs only when CheckBox10 is checked, and then it sets h52, so outside
+                ' Runs only when CheckBox10 is checked, and then it sets statusDX, so outside
                 ' DC1/DC2 mode the first pass does not exit at the bit test.
                 While QTH = "****"
                     '** Thread Sleep
@@ -247,10 +240,10 @@ Partial Public Class Form1
                             QTH = Sbuf(THW_QTH)
                         End If
                     End If
-                    ' VB compares left to right, so this reads ((hStatus And h52) = h52) =
-                    ' False. The wait ends as soon as the 0x0008 bit is clear, keeping
-                    ' whatever QTH has arrived by then.
-                    If (hStatus And h52) = h52 = False Then
+                    ' VB compares left to right, so this reads
+                    ' ((hStatus And statusDX) = statusDX) = False. The wait ends as soon as the
+                    ' 0x0008 bit is clear, keeping whatever QTH has arrived by then.
+                    If (hStatus And statusDX) = statusDX = False Then
                         If QTH = "****" Then
                             QTH = ""
                         End If
@@ -501,7 +494,7 @@ Partial Public Class Form1
 
                 ' Convert.ToString of a TimeSpan looks like "00:00:02.3456789". Substring(6,
                 ' 6) takes "02.345", the seconds to three decimals.
-                If Convert.ToString(sw.Elapsed).Length >= THW_QTH Then
+                If Convert.ToString(sw.Elapsed).Length >= 12 Then
                     rTime = Convert.ToString(sw.Elapsed).Substring(6, 6) & "秒 + ResponseTime 掛かりました" & vbCrLf & vbCrLf
                 End If
 

@@ -146,10 +146,10 @@ Partial Public Class Form1
         Adif1.qso_date = timeOnOffVar.Substring(0, 4) + timeOnOffVar.Substring(5, 2) + timeOnOffVar.Substring(8, 2)
         ' A colon at this offset means a one-digit hour. Padding with "0" keeps time_on starting
         ' with four HHmm digits.
-        If timeOnOffVar.Substring(THW_QTH, 1) = ":" Then
-            Adif1.time_on = "0" + timeOnOffVar.Substring(THW_NAME, 1) + timeOnOffVar.Substring(THW_REMARKS1, 2)
+        If timeOnOffVar.Substring(12, 1) = ":" Then
+            Adif1.time_on = "0" + timeOnOffVar.Substring(11, 1) + timeOnOffVar.Substring(13, 2)
         Else
-            Adif1.time_on = timeOnOffVar.Substring(THW_NAME, 2) + timeOnOffVar.Substring(THW_REMARKS2, 2)
+            Adif1.time_on = timeOnOffVar.Substring(11, 2) + timeOnOffVar.Substring(14, 2)
         End If
 
         ' Each contact carries one timestamp, so the off date and time copy the on values.
@@ -262,7 +262,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Returns the last lines of a file by scanning backwards in 32-byte chunks for THW_QSL bytes.
+    ''' Returns the last lines of a file by scanning backwards in 32-byte chunks for line feed bytes (10).
     ''' FileShare.ReadWrite lets it read a log that another program still has open for writing.
     ''' </summary>
     Public Shared Function Tail(ByVal path As String, Optional ByVal lines As Integer = 1, Optional ByVal encoding As String = "UTF-8") As String
@@ -308,7 +308,7 @@ Partial Public Class Form1
 
                 '改行位置カウント
                 For i As Integer = makeBufLen - 1 To 0 Step -1
-                    If buf(i) = THW_QSL Then
+                    If buf(i) = 10 Then
                         ' On the first chunk, a delimiter in the file's very last byte is not
                         ' counted, so a trailing terminator does not produce an empty last line.
                         If firstReadFlg AndAlso i = makeBufLen - 1 Then
@@ -617,7 +617,7 @@ Partial Public Class Form1
             tim1.Stop()
             ' Elapsed prints as "hh:mm:ss.fffffff". Example: "00:00:12.3456789" gives "12.345".
             ' The length check guards Substring against shorter text.
-            If Convert.ToString(tim1.Elapsed).Length >= THW_QTH Then
+            If Convert.ToString(tim1.Elapsed).Length >= 12 Then
                 eqslMessage = Convert.ToString(tim1.Elapsed).Substring(6, 6) + "秒 + ResponseTime 掛かりました" + vbCrLf + vbCrLf
             End If
             f7.Dispose()
@@ -636,12 +636,12 @@ Partial Public Class Form1
             getLotwUserActivity()
             f71.Dispose()
             tim2.Stop()
-            If Convert.ToString(tim2.Elapsed).Length >= THW_QTH Then
+            If Convert.ToString(tim2.Elapsed).Length >= 12 Then
                 lotwMessage = Convert.ToString(tim2.Elapsed).Substring(6, 6) + "秒 + ResponseTime 掛かりました" + vbCrLf + vbCrLf
             End If
         End If
         tim3.Stop()
-        If Convert.ToString(tim3.Elapsed).Length >= THW_QTH Then
+        If Convert.ToString(tim3.Elapsed).Length >= 12 Then
             totalMessage = "トータル" + Convert.ToString(tim3.Elapsed).Substring(6, 6) + "秒 + ResponseTime 掛かりました"
         End If
 
@@ -716,14 +716,14 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub timeSet3T(ByVal str As String)
-        ' Here str already holds "HH:mm" at the THW_QTH offset, so five characters are copied as
+        ' Here str already holds "HH:mm" at offset 12, so five characters are copied as
         ' they are.
-        If Mid(TextBox3.Text, 1, 2) = "00" And Mid(str, THW_QTH, 2) = "23" Then
+        If Mid(TextBox3.Text, 1, 2) = "00" And Mid(str, 12, 2) = "23" Then
             Dim dt As Object = DateAdd("d", -1, DateValue("20" + TextBox2.Text))
             TextBox2.Text = Mid(DateTime.Parse(dt).ToString("yyyy/MM/dd"), 3, 8)
         End If
 
-        TextBox3.Text = Mid(str, THW_QTH, 5) + "U"
+        TextBox3.Text = Mid(str, 12, 5) + "U"
 
         If JSTflag = True Then
             Dim outTime As DateTime = DateTime.Parse("20" + TextBox2.Text + " " + Mid(TextBox3.Text, 1, 5)).ToLocalTime()

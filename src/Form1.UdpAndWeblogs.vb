@@ -533,7 +533,7 @@ Partial Public Class Form1
 
                 ' Blocks the calling thread until tqsl exits; there is no timeout.
                 p.WaitForExit()
-                resultText2 = Tail(resultFilename, THW_QSL, "Shift-JIS")
+                resultText2 = Tail(resultFilename, 10, "Shift-JIS")
                 resultSub2 = resultText2
                 ' Success is judged only by "(0)" appearing in the Shift-JIS tail of the stderr
                 ' file. Any exception counts as failure.
@@ -650,7 +650,7 @@ Partial Public Class Form1
         Next
 
         If Not eqslFindCallsign Then
-            BrowserHeight += THW_Get_CALL
+            BrowserHeight += 100
             eqslActiveUser = False
             QslLetters1.eqslAgMember = "0"
             searchText = searchText & "<html><body><center><h2><font color=red>" & TextBox1.Text & " : Not Find Callsign on AGMemberListDated.txt.</font></h2></center><br /><br /></body></html>"
@@ -727,7 +727,7 @@ Partial Public Class Form1
         Next
 
         If Not clublogFindCallsign Then
-            BrowserHeight += THW_Get_CALL
+            BrowserHeight += 100
             clublogActiveUser = False
             QslLetters1.clublogActiveUser = "0"
             searchText = searchText & "<html><body><center><h2><font color=red>" & TextBox1.Text & " : Not find callsign on ClubLog.</font></h2></center><br /><br /></body></html>"

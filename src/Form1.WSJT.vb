@@ -61,12 +61,11 @@ Partial Public Class Form1
         End Try
         resstr = System.Text.Encoding.UTF8.GetString(resbyte)
 
-        ' Without this marker the callsign counts as unregistered, and the output area grows by
-        ' THW_Get_CALL (100).
+        ' Without this marker the callsign counts as unregistered, and the output area grows by 100.
         If (resstr.IndexOf("Logbook update: ") < 0) Then
             resstr = Callsign & " is not registerd.<br />" & vbNewLine & vbNewLine
             AddQslLetters1.hrdlogActiveUser = "0"
-            BrowserHeight = BrowserHeight + THW_Get_CALL
+            BrowserHeight = BrowserHeight + 100
             hrdlogActiveUser = False
             AddQslLetters1.hrdlogActiveUser = "0"
             searchText = searchText & "<html><body><center><h2><font color=red>" & TextBox1.Text & " : Not find callsign on HRDLog.</font></h2></center><br /><br /></body></html>"
@@ -205,7 +204,7 @@ Partial Public Class Form1
         Next line
 
         If (lotWFindCallsign = False) Then
-            BrowserHeight = BrowserHeight + THW_Get_CALL
+            BrowserHeight = BrowserHeight + 100
             lotwActiveUser = False
             QslLetters1.lotwActiveUser = "0"
             searchText = searchText & "<html><body><center><h2><font color=red>" & TextBox1.Text & " : Not find callsign on LotwUserActivity.csv.</font></h2></center><br /><br /></body></html>"
@@ -525,9 +524,9 @@ Partial Public Class Form1
                         If All = "+" Or All = "-" Then
 
                             ' Appending "000" gives Substring enough characters when the text is
-                            ' short. THW_NAME (11) keeps hours to hundredths: "11:59:59.3000000"
+                            ' short. 11 characters keep hours to hundredths: "11:59:59.3000000"
                             ' becomes "11:59:59.30".
-                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " " & (DTELAPSE.ToString & "000").Substring(0, THW_NAME) & " " & ccc & dtave.ToString("F1") & " wsjt " & eee & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
+                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " " & (DTELAPSE.ToString & "000").Substring(0, 11) & " " & ccc & dtave.ToString("F1") & " wsjt " & eee & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
                         Else
 
                             Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " --:--:--.-- " & ccc & dtave.ToString("F1") & " wsjt " & eee & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)

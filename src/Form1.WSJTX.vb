@@ -250,7 +250,7 @@ Partial Public Class Form1
                             logstrDate = Ncounter.ToString("D3") & " " &
                                 Convert.ToInt32(divs).ToString("D3") & " " & DTtitle & " " &
                                 logDttim.ToString("HH:mm:ss.ff") & " " &
-                                (elapsedTime.ToString & "000").Substring(0, THW_NAME) & " " & DATstr_signplus & dtave.ToString("F1") & " " &
+                                (elapsedTime.ToString & "000").Substring(0, 11) & " " & DATstr_signplus & dtave.ToString("F1") & " " &
                                  "jt-x" & " " & DATstr_signR & DTstr & " " & (elapsedTimeretry & "000").Substring(0, 4) & " " & DTbuffLine & vbCrLf
                         Else
                             logstrDate = Ncounter.ToString("D3") & " " &

@@ -32,8 +32,8 @@ Partial Public Class Form1
     ''' Field initializers run in declaration order, so InitLeft and InitTop must stay above this
     ''' line. The sum is stored back as text: 0 + 50 gives "50".
     ''' </summary>
-    Public InitSetupLeft As String = Convert.ToInt32(InitLeft) + Convert.ToInt32("50")
-    Public InitSetupTop As String = Convert.ToInt32(InitTop) + Convert.ToInt32("50")
+    Public InitSetupLeft As String = Convert.ToInt32(InitLeft) + 50
+    Public InitSetupTop As String = Convert.ToInt32(InitTop) + 50
     Public InitSetupWidth As String = "608"
     Public InitSetupHeight As String = "457"
 
@@ -46,7 +46,7 @@ Partial Public Class Form1
     Public SetupWidth As String = InitSetupWidth
     Public SetupHeight As String = InitSetupHeight
 
-    Public InitClockAdjLeft As String = Convert.ToInt32(InitLeft) + Convert.ToInt32(0)
+    Public InitClockAdjLeft As String = Convert.ToInt32(InitLeft)
     ''' <summary>
     ''' Places the clock-adjust window directly below the main window. With the defaults, 0 + 275
     ''' gives a top of "275".
@@ -61,11 +61,10 @@ Partial Public Class Form1
     Public ClockAdjHeight As String = InitClockAdjHeight
 
     ''' <summary>
-    ''' Offsets are added to the literal "0", not to InitLeft or InitTop, so this position does not
-    ''' follow the main window's origin.
+    ''' This position does not follow the main window's origin.
     ''' </summary>
-    Public InitJTposLeft As String = Convert.ToInt32("0") + Convert.ToInt32("50")
-    Public InitJTposTop As String = Convert.ToInt32("0") + Convert.ToInt32("50")
+    Public InitJTposLeft As String = "50"
+    Public InitJTposTop As String = "50"
     Public InitJTposWidth As String = "320"
     Public InitJTposHeight As String = "250"
 
@@ -77,8 +76,8 @@ Partial Public Class Form1
     Public DispWidth As String = "1920"
     Public DispHeight As String = "1080"
 
-    Public InitSetMyCallMyGlLeft As String = Convert.ToInt32("0") + Convert.ToInt32("28")
-    Public InitSetMyCallMyGlTop As String = Convert.ToInt32("0") + Convert.ToInt32("130")
+    Public InitSetMyCallMyGlLeft As String = "28"
+    Public InitSetMyCallMyGlTop As String = "130"
     Public InitSetMyCallMyGlWidth As String = "837"
     Public InitSetMyCallMyGlHeight As String = "231"
 
@@ -92,7 +91,7 @@ Partial Public Class Form1
     ''' gives a left of "517".
     ''' </summary>
     Public InitResponseDisplayLeft As String = Convert.ToInt32(InitLeft) + Convert.ToInt32(InitWidth)
-    Public InitResponseDisplayTop As String = Convert.ToInt32(InitTop) + Convert.ToInt32("0")
+    Public InitResponseDisplayTop As String = Convert.ToInt32(InitTop)
     Public InitResponseDisplayWidth As String = "800"
     Public InitResponseDisplayHeight As String = "600"
 
@@ -101,8 +100,8 @@ Partial Public Class Form1
     Public responseDisplayWidth As String = InitResponseDisplayWidth
     Public responseDisplayHeight As String = InitResponseDisplayHeight
 
-    Public InitNetConnectionTimeLeft As String = Convert.ToInt32(InitLeft) + Convert.ToInt32("50")
-    Public InitNetConnectionTimeTop As String = Convert.ToInt32(InitTop) + Convert.ToInt32("50")
+    Public InitNetConnectionTimeLeft As String = Convert.ToInt32(InitLeft) + 50
+    Public InitNetConnectionTimeTop As String = Convert.ToInt32(InitTop) + 50
     Public InitNetConnectionTimeWidth As String = "400"
     Public InitNetConnectionTimeHeight As String = "120"
 
@@ -111,8 +110,8 @@ Partial Public Class Form1
     Public NetConnectionTimeWidth As String = InitNetConnectionTimeWidth
     Public NetConnectionTimeHeight As String = InitNetConnectionTimeHeight
 
-    Public InitDefaultQslLettersLeft As String = Convert.ToInt32("0") + Convert.ToInt32("460")
-    Public InitDefaultQslLettersTop As String = Convert.ToInt32("0") + Convert.ToInt32("120")
+    Public InitDefaultQslLettersLeft As String = "460"
+    Public InitDefaultQslLettersTop As String = "120"
     Public InitDefaultQslLettersWidth As String = "140"
     Public InitDefaultQslLettersHeight As String = "230"
 
