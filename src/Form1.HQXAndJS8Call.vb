@@ -59,7 +59,7 @@ Partial Public Class Form1
         Dim CaFlag As String = " "
         Dim punct, dtt As String
         Dim dtTime As DateTime
-        Dim num As Single
+        Dim dtAbs As Single
 
         ' ComboBox7 is a fixed offset in seconds added to every computed time, including the
         ' no-adjust "O" case. It is parsed as the seconds part of a time, so it must be a
@@ -176,28 +176,28 @@ Partial Public Class Form1
                                         ' seconds and a negative one sets it forward. The flag
                                         ' records the direction for the log.
                                         If dtave > 0 Then
-                                            num = dtave
+                                            dtAbs = dtave
                                             CaFlag = "-"
                                         Else
-                                            num = -dtave
+                                            dtAbs = -dtave
                                             CaFlag = "+"
                                         End If
                                         If CaFlag = "-" Then
-                                            dts = Convert.ToString(num)
-                                            ' DateTime.Parse needs num below 60 and written in
+                                            dts = Convert.ToString(dtAbs)
+                                            ' DateTime.Parse needs dtAbs below 60 and written in
                                             ' plain decimal form.
                                             dtTime = DateTime.Parse("0:0:" + dts)
                                             ' Both parsed values carry today's date, so Now minus
-                                            ' dtTime is the time of day less num seconds. Example:
+                                            ' dtTime is the time of day less dtAbs seconds. Example:
                                             ' at 12:34:56.50 with dtave 0.35 this gives
                                             ' 12:34:56.15.
                                             clockAdjTimeSpan = DateTime.Now.Subtract(dtTime)
                                         Else
-                                            dts = Convert.ToString(num)
+                                            dts = Convert.ToString(dtAbs)
                                             dtTime = DateTime.Parse("0:0:" + dts)
                                             okovTimeSpan = dtTime.Subtract(oktimeSpan)
                                             ' Now minus midnight is the time of day, and adding
-                                            ' okovTimeSpan moves it forward by num seconds.
+                                            ' okovTimeSpan moves it forward by dtAbs seconds.
                                             ' Example: at 12:34:56.50 with dtave -0.35 this gives
                                             ' 12:34:56.85.
                                             clockAdjTimeSpan = DateTime.Now.Subtract(oktimeSpan)
@@ -528,7 +528,7 @@ Partial Public Class Form1
         Dim CaFlag As String = " "
         Dim punct, dtt As String
         Dim dtTime As DateTime
-        Dim num As Single
+        Dim dtAbs As Single
 
         Dim okDt As DateTime = DateTime.Parse("0:0:" + Convert.ToSingle(SetupForm.ComboBox7.Text).ToString)
         Dim dts As String = "0.00"
@@ -614,18 +614,18 @@ Partial Public Class Form1
                                         CaFlag = "O"
                                     Else
                                         If dtave > 0 Then
-                                            num = dtave
+                                            dtAbs = dtave
                                             CaFlag = "-"
                                         Else
-                                            num = -dtave
+                                            dtAbs = -dtave
                                             CaFlag = "+"
                                         End If
                                         If CaFlag = "-" Then
-                                            dts = Convert.ToString(num)
+                                            dts = Convert.ToString(dtAbs)
                                             dtTime = DateTime.Parse("0:0:" + dts)
                                             clockAdjTimeSpan = DateTime.Now.Subtract(dtTime)
                                         Else
-                                            dts = Convert.ToString(num)
+                                            dts = Convert.ToString(dtAbs)
                                             dtTime = DateTime.Parse("0:0:" + dts)
                                             okovTimeSpan = dtTime.Subtract(oktimeSpan)
                                             clockAdjTimeSpan = DateTime.Now.Subtract(oktimeSpan)

@@ -163,7 +163,7 @@ Partial Public Class Form1
 
             Dim Arr1(16) As String
             Dim Arr2(16) As String
-            Dim num As Integer
+            Dim valueLength As Integer
             Dim li, tmp1, tmp3, tmp4 As String
             Dim sp2 As String = ">"
             Dim sp3 As String = ":"
@@ -188,11 +188,11 @@ Partial Public Class Form1
                             tmp4 = Arr1(0)
                             Arr2 = tmp4.Split(sp3)
                             ' The declared length decides how much of the value is kept. For
-                            ' example, "MODE:3>FT8 " gives num = 3 and li = "FT8". A type suffix
-                            ' as in "MODE:3:S" still leaves the length in Arr2(1). A tag without
-                            ' ":" throws here.
-                            num = Convert.ToInt32(Arr2(1))
-                            li = Mid(Arr1(1), 1, num)
+                            ' example, "MODE:3>FT8 " gives valueLength = 3 and li = "FT8". A type
+                            ' suffix as in "MODE:3:S" still leaves the length in Arr2(1). A tag
+                            ' without ":" throws here.
+                            valueLength = Convert.ToInt32(Arr2(1))
+                            li = Mid(Arr1(1), 1, valueLength)
                             ' Names match only in all-upper or all-lower case; mixed case such as
                             ' "Call" falls to Case Else and is ignored.
                             Select Case Arr2(0)

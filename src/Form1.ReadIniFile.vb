@@ -788,14 +788,14 @@ Partial Public Class Form1
                         ' items are read; a missing or malformed item throws and the file is
                         ' treated as damaged.
                         Case "Base64Remarks1List"
-                            Dim tmp_var_TextLine() As String
-                            Dim tmp_Array() As Byte
+                            Dim base64Items() As String
+                            Dim itemBytes() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", 8)
+                            base64Items = Split(arTextLine(1), ",", 8)
                             For i = 0 To 7
                                 ' Decode it.
-                                tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))
-                                Remarks1List(i) = Encoding.Unicode.GetString(tmp_Array)
+                                itemBytes = Convert.FromBase64String(base64Items(i))
+                                Remarks1List(i) = Encoding.Unicode.GetString(itemBytes)
                             Next
 
                             For i = 0 To 9
@@ -828,14 +828,14 @@ Partial Public Class Form1
                         ' Ten items are read, indices 0 to 9. The split must give at least ten,
                         ' otherwise indexing throws.
                         Case "Base64Remarks1ExtList"
-                            Dim tmp_var_TextLine() As String
-                            Dim tmp_Array() As Byte
+                            Dim base64Items() As String
+                            Dim itemBytes() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", 10)
+                            base64Items = Split(arTextLine(1), ",", 10)
                             For i = 0 To 9
                                 ' Decode it.
-                                tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))
-                                Remarks1ExtList(i) = Encoding.Unicode.GetString(tmp_Array)
+                                itemBytes = Convert.FromBase64String(base64Items(i))
+                                Remarks1ExtList(i) = Encoding.Unicode.GetString(itemBytes)
                             Next
 
                             ComboBox1.Items.Clear()
@@ -924,14 +924,14 @@ Partial Public Class Form1
                             End With
 
                         Case "Base64Remarks2List"
-                            Dim tmp_var_TextLine() As String
-                            Dim tmp_Array() As Byte
+                            Dim base64Items() As String
+                            Dim itemBytes() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", 8)
+                            base64Items = Split(arTextLine(1), ",", 8)
                             For i = 0 To 7
                                 ' Decode it.
-                                tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))
-                                Remarks2List(i) = Encoding.Unicode.GetString(tmp_Array)
+                                itemBytes = Convert.FromBase64String(base64Items(i))
+                                Remarks2List(i) = Encoding.Unicode.GetString(itemBytes)
                             Next
 
                             For i = 0 To 9
@@ -962,14 +962,14 @@ Partial Public Class Form1
                             End With
 
                         Case "Base64Remarks2ExtList"
-                            Dim tmp_var_TextLine() As String
-                            Dim tmp_Array() As Byte
+                            Dim base64Items() As String
+                            Dim itemBytes() As Byte
 
-                            tmp_var_TextLine = Split(arTextLine(1), ",", 10)
+                            base64Items = Split(arTextLine(1), ",", 10)
                             For i = 0 To 9
                                 ' Decode it.
-                                tmp_Array = Convert.FromBase64String(tmp_var_TextLine(i))
-                                Remarks2ExtList(i) = Encoding.Unicode.GetString(tmp_Array)
+                                itemBytes = Convert.FromBase64String(base64Items(i))
+                                Remarks2ExtList(i) = Encoding.Unicode.GetString(itemBytes)
                             Next
 
                             ComboBox2.Items.Clear()

@@ -107,7 +107,7 @@ Partial Public Class Form1
     Private Sub Udpprocess()
         '入感データ表示
 
-        Dim dummy As String = ""
+        Dim udpText As String = ""
         Dim aw() As String = {" ", " "}
         Dim s As String = ""
         Dim ss As String = ""
@@ -125,12 +125,12 @@ Partial Public Class Form1
                 ' Cleared as the message is taken, so a message that throws below is not parsed
                 ' again on the next poll, and one that arrives meanwhile raises it again.
                 UdpRcvFlg = False
-                dummy = UdpMsg
+                udpText = UdpMsg
                 ' Some senders wrap the record as JSON with a "value":" key. If that marker is
                 ' absent (length 1), the whole message is treated as raw ADIF.
-                aw = Split(dummy, "value"":""")
+                aw = Split(udpText, "value"":""")
                 If aw.Length = 1 Then
-                    s = dummy
+                    s = udpText
                 Else
                     If aw(1) <> """}" Then
                         ' The closing "} becomes <eor> so the record gets a terminator. Example:

@@ -263,9 +263,9 @@ Partial Public Class Form1
         Dim DTHOSEI As TimeSpan        '補正に使う
         Dim tSng As Single                'WSJT
         Dim IfTime As String = " "
-        Dim ccc As String = ""
-        Dim ddd As String = ""
-        Dim eee As String = ""
+        Dim dtaveSign As String = ""
+        Dim dtsumSign As String = ""
+        Dim dtSign As String = ""
         Dim Count1 As String        'カウンター表示
         Dim NOWDT As DateTime             'カウンター表示に使う
         Dim sjisEnc As Encoding = Encoding.GetEncoding("shift_jis")
@@ -493,28 +493,28 @@ Partial Public Class Form1
                         ' Negative values already carry "-" from ToString, so only a plus sign is
                         ' added. A value shown as "0.0" gets a space instead.
                         If dtave >= 0 Then  'フレームレイアウトのためのフォーマット表示
-                            ccc = "+"
+                            dtaveSign = "+"
                         End If
                         If dtave.ToString("F1") = "0.0" Then
-                            ccc = " "
+                            dtaveSign = " "
                         End If
 
 
                         If dtsum >= 0 Then
-                            ddd = "+"
+                            dtsumSign = "+"
                         End If
                         If dtsum.ToString("F1") = "0.0" Then
-                            ddd = " "
+                            dtsumSign = " "
                         End If
 
                         If dt = "-" Then
-                            eee = " "
+                            dtSign = " "
                             dt = "*.*"  'フレームレイアウトのためのフォーマット表示
                         Else
                             If dt.Substring(0, 1) = "-" Then
 
                             Else
-                                eee = "+"
+                                dtSign = "+"
                             End If
                         End If
 
@@ -526,10 +526,10 @@ Partial Public Class Form1
                             ' Appending "000" gives Substring enough characters when the text is
                             ' short. 11 characters keep hours to hundredths: "11:59:59.3000000"
                             ' becomes "11:59:59.30".
-                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " " & (DTELAPSE.ToString & "000").Substring(0, 11) & " " & ccc & dtave.ToString("F1") & " wsjt " & eee & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
+                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " " & (DTELAPSE.ToString & "000").Substring(0, 11) & " " & dtaveSign & dtave.ToString("F1") & " wsjt " & dtSign & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
                         Else
 
-                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " --:--:--.-- " & ccc & dtave.ToString("F1") & " wsjt " & eee & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
+                            Count1 = (Ncounter.ToString("D3") & " " & Convert.ToInt32(divs).ToString("D3") & " " & All & " " & NOWDT.ToString("HH:mm:ss.ff") & " --:--:--.-- " & dtaveSign & dtave.ToString("F1") & " wsjt " & dtSign & dt & " " & (IfTime.ToString & "000").Substring(0, 4) & " " & buf & vbCrLf)
                         End If
                         'txt,logを作成している場合
                         If ClockAdjCreateLog = "True" Then

@@ -23,9 +23,9 @@ Public Class Form8
         ' Update
         ListBox1.Items.Clear()
         ListBox1.Items.AddRange(f1.defaultQslLettersList)
-        Dim num As Integer = ListBox1.Items.Count
+        Dim itemCount As Integer = ListBox1.Items.Count
         ' defaultQslLettersList needs at least one entry, otherwise SetSelected(-1) throws.
-        ListBox1.SetSelected(num - 1, True)
+        ListBox1.SetSelected(itemCount - 1, True)
         TextBox1.Text = f1.defaultQslLetters
 
     End Sub
@@ -58,44 +58,44 @@ Public Class Form8
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
         Dim i As Integer = 0
-        Dim num2 As Integer = 0
-        Dim num3 As Integer = 0
+        Dim itemCount As Integer = 0
+        Dim deletedIndex As Integer = 0
         ' There are 17 slots, while Add caps the list at 8, so strList(i + 1) stays in range and
         ' an unused slot shifts in at the end.
         Dim strList(16) As String
 
 
-        num2 = ListBox1.Items.Count
-        If num2 > 0 Then
+        itemCount = ListBox1.Items.Count
+        If itemCount > 0 Then
 
             '### Copy Array
-            num3 = ListBox1.SelectedIndex ' Get Selected Index
-            ' This reads each item by selecting it, so the selection is saved first in num3.
-            For i = 0 To (num2 - 1) ' Array Copy 
+            deletedIndex = ListBox1.SelectedIndex ' Get Selected Index
+            ' This reads each item by selecting it, so the selection is saved first in deletedIndex.
+            For i = 0 To (itemCount - 1) ' Array Copy 
                 ListBox1.SelectedIndex = i
                 strList(i) = ListBox1.SelectedItem
             Next
 
             ' Shift the later items left. After the loop i equals the old count, and the re-add
             ' below drops the last slot. For example, A,B,C deleting index 1 gives A,C.
-            For i = num3 To (num2 - 1)
+            For i = deletedIndex To (itemCount - 1)
                 strList(i) = strList(i + 1)
             Next
-            num2 = i
+            itemCount = i
 
             '### Clone Items
             ListBox1.Items.Clear()
-            For i = 0 To (num2 - 2) ' Array Copy 
+            For i = 0 To (itemCount - 2) ' Array Copy 
                 ListBox1.Items.Add(strList(i))
             Next
 
             ' Select the previous item, or the first one when index 0 was deleted.
-            If num3 = 0 Then
-                num3 = 1
+            If deletedIndex = 0 Then
+                deletedIndex = 1
             End If
 
-            If num2 > 1 Then
-                ListBox1.SelectedIndex = num3 - 1
+            If itemCount > 1 Then
+                ListBox1.SelectedIndex = deletedIndex - 1
             End If
 
         End If
@@ -106,11 +106,11 @@ Public Class Form8
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         Dim i As Integer = 0
-        Dim num2 As Integer = 0
+        Dim itemCount As Integer = 0
 
-        num2 = ListBox1.Items.Count
+        itemCount = ListBox1.Items.Count
         i = ListBox1.SelectedIndex ' Get Selected Index
-        If i < num2 - 1 Then
+        If i < itemCount - 1 Then
             ListBox1.SelectedIndex = i + 1
         End If
 
@@ -119,7 +119,7 @@ Public Class Form8
     ' Button4 = Add (to ListBox1)
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
-        Dim num As Integer = 0
+        Dim itemCount As Integer = 0
 
         ' The cap of 8 matches the Split limit used in Save.
         If ListBox1.Items.Count < 8 Then
@@ -132,8 +132,8 @@ Public Class Form8
             End If
 
             ListBox1.Items.Add(TextBox1.Text) ' Add ListBox
-            num = ListBox1.Items.Count
-            ListBox1.SetSelected(num - 1, True)
+            itemCount = ListBox1.Items.Count
+            ListBox1.SetSelected(itemCount - 1, True)
 
             ' The first item added becomes Form1's default letters.
             If ListBox1.Items.Count = 1 Then
@@ -148,21 +148,19 @@ Public Class Form8
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
 
         Dim i As Integer = 0
-        Dim num2 As Integer = 0
+        Dim itemCount As Integer = 0
         Dim defaultQslLetters As String = ""
-        Dim t As String = ""
-        Dim u As String = ""
 
-        num2 = ListBox1.Items.Count
-        If num2 > 0 Then
+        itemCount = ListBox1.Items.Count
+        If itemCount > 0 Then
 
             ' Items are joined with commas in list order. An entry that contains a comma comes
             ' back as separate entries.
             ListBox1.SelectedIndex = i
             defaultQslLetters = ListBox1.SelectedItem
 
-            If num2 > 1 Then
-                For i = 1 To (num2 - 1)
+            If itemCount > 1 Then
+                For i = 1 To (itemCount - 1)
                     ListBox1.SelectedIndex = i
                     defaultQslLetters = defaultQslLetters + "," + ListBox1.SelectedItem
                 Next i
