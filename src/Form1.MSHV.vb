@@ -21,9 +21,6 @@ Partial Public Class Form1
     Public multiThreadMshv As Integer
     Public Decoder6 As String       'Var for MSHV Decoder Identifikation
 
-#Region "ADIF Class"
-
-#End Region
     ''' <summary>
     ''' Builds one ADIF record from Adif1. Each field is written as &lt;tag:length&gt;value, where
     ''' length is the number of characters in the value. Fields are separated by a space, and the

@@ -262,7 +262,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Returns the last lines of a file by scanning backwards in 32-byte chunks for line feed bytes (10).
+    ''' Returns the last lines of a file by scanning backwards in 32-byte chunks for line feeds (10).
     ''' FileShare.ReadWrite lets it read a log that another program still has open for writing.
     ''' </summary>
     Public Shared Function Tail(ByVal path As String, Optional ByVal lines As Integer = 1, Optional ByVal encoding As String = "UTF-8") As String

@@ -28,10 +28,10 @@ Public Class Form4
         Dim formOwner As Form1
         formOwner = CType(Me.Owner, Form1)
         ' Filled before the move, so they show where the window was.
-        Label2.Text = Convert.ToInt32(formOwner.Left).ToString
-        Label4.Text = Convert.ToInt32(formOwner.Top).ToString
-        TextBox1.Text = formOwner.DispWidth.ToString
-        TextBox2.Text = formOwner.DispHeight.ToString
+        Label2.Text = formOwner.Left.ToString
+        Label4.Text = formOwner.Top.ToString
+        TextBox1.Text = formOwner.DispWidth
+        TextBox2.Text = formOwner.DispHeight
         Me.Refresh()
 
         ' The dialog stays open with these values: Button1 moves the window, Button2 closes.
