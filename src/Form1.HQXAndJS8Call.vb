@@ -69,7 +69,6 @@ Partial Public Class Form1
         Dim oktimeSpan As DateTime = DateTime.Parse("0:0:0")
         Dim j, bufCount As Integer
         Dim bufArray(256) As String
-        Dim bufArraySp(16) As String
         Dim elapsTimeMs As String = " "
         Dim clockAdjTimeSpan As System.TimeSpan
         Dim okovTimeSpan As System.TimeSpan
@@ -293,7 +292,6 @@ Partial Public Class Form1
     Private Sub HQXprocess()
 
         Dim bufCount As Integer
-        Dim bufArray(256) As String
 
         Try
             bufCount = buffSize

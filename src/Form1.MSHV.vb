@@ -127,7 +127,6 @@ Partial Public Class Form1
         Dim postMessage() As String = New String(16) {}   '切り分けた電文の格納用配列
         Dim statData() As String = New String(16) {}      '切り分けたstat部の格納用配列
         Dim nullArray() As String = New String(16) {}
-        Dim workData() As String = New String(16) {}
         Dim elapsedMs As String = " "
         Dim elapsedTime As TimeSpan
         Dim dtsSub As TimeSpan
@@ -388,7 +387,6 @@ Partial Public Class Form1
         Dim dummyHDmy1 As String = "00000000"
         Dim dummyHDmy2 As String = "0000"
         Dim dummyHDmy3 As String = "N0CALL"
-        Dim postMessage() As String = New String(256) {}   '切り分けた電文の格納用配列
         Dim DTtime As DateTime
         Try
 
@@ -553,7 +551,6 @@ Partial Public Class Form1
         Dim postMessage() As String = New String(16) {}   '切り分けた電文の格納用配列
         Dim statData() As String = New String(16) {}      '切り分けたstat部の格納用配列
         Dim nullArray() As String = New String(16) {}
-        Dim workData() As String = New String(16) {}
         Dim elapsedMs As String = " "
         Dim elapsedTime As TimeSpan
         Dim dtsSub As TimeSpan

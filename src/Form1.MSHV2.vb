@@ -31,7 +31,6 @@ Partial Public Class Form1
     Private Sub MSHV2process()
         '------MSHV2処理
         Dim start As String
-        Dim buf(256) As String
         Dim wkQSO_DATE7 As String
         Dim wkTIME_ON7 As String
         Dim wkCALL7 As String

@@ -336,7 +336,6 @@ Partial Public Class Form1
     ''' no settings file exists yet, so an existing one is never overwritten.
     ''' </summary>
     Private Sub getIniFilePath()
-        Dim SelectLOgFolder As Form7 = New Form7
         fOlderPathAppdata = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData)
         fOlderPathInidata = fOlderPathAppdata & "\" & IniFOlderName
 

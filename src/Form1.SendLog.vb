@@ -745,10 +745,6 @@ Partial Public Class Form1
         'デフォルトでTrue
         fbd.ShowNewFolderButton = True
 
-        Dim currentDt As DateTime = DateTime.Now
-        Dim year As String = CStr(currentDt.Year)
-        Dim month As String = currentDt.ToString("MM")
-
         If fbd.ShowDialog(Me) = DialogResult.OK Then
             filePathJTAlertLogAdi = fbd.SelectedPath & "\log.adi"
         End If

@@ -508,16 +508,8 @@ Partial Public Class Form1
             frm.ShowDialog()
             frm.Dispose()
         End If
-        Dim errx As String = ""
-        Dim erru As String = ""
-        Dim debug_msg As String = ""
-        Dim tim1 As New Stopwatch()
-        Dim tim2 As New Stopwatch()
-        Dim tim3 As New Stopwatch()
 
         If allowInternetAccess = True Then
-            Dim tmno As String = System.IO.File.GetLastWriteTime(filePathAGmemberDated)
-            Dim frm1 As New Form7
             Dim fi As New FileInfo(filePathAGmemberDated)
             Dim fimodate As DateTime = fi.LastWriteTime
             Dim todaydate As DateTime = DateTime.Today
@@ -598,7 +590,6 @@ Partial Public Class Form1
         Dim tim1 As New Stopwatch()
         Dim tim2 As New Stopwatch()
         Dim tim3 As New Stopwatch()
-        Dim tmno As String = System.IO.File.GetLastWriteTime(filePathAGmemberDated)
         Dim f7 As New Form7
         totalMessage = ""
 

@@ -312,8 +312,6 @@ Partial Public Class Form1
 
         Dim resultBytes As Byte()
 
-        Dim temp As String = clublogMakeAdif()
-
         '送信するデータを格納するオブジェクトのインスタンスを作成
         prm.Clear()
         'パラメータを追加する
@@ -518,7 +516,6 @@ Partial Public Class Form1
         ' lotwLocation is set.
         p.StartInfo.Arguments = "/c """ & lotwUploadFilePath & """" & strLotwLocation & AdiFile & " 1>" & fileName & " 2>" & resultFilename  '絶対パス指定を "" でくくる
 
-        Dim result As String = ""
         Dim resultText As String = ""
         Dim resultSub2 As String = ""
         Dim resultText2 As String = ""

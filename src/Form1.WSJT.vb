@@ -222,7 +222,6 @@ Partial Public Class Form1
         ' normal window handling is lost.
         If (m.Msg = WM_COPYDATA) Then
             Dim cds As COPYDATASTRUCT = CType(Marshal.PtrToStructure(m.LParam, GetType(COPYDATASTRUCT)), COPYDATASTRUCT)
-            Dim pattern As String = vbCr 'CR
             ' Carriage returns are removed so that CRLF and LF text both split into one entry per
             ' line.
             Dim input As String = cds.lpData.Replace(vbCr, "")

@@ -28,7 +28,7 @@ Partial Public Class Form1
         Dim DTline, DTbuffLine, DT2, DTDataNow1 As String
         Dim buff(256) As String
         Dim filedata, filedata0 As String
-        Dim DTitems(16), DT0(16), DT1(16), DTwork(16) As String
+        Dim DTitems(16), DT0(16), DT1(16) As String
         Dim elapsedTimeretry As String = " "
         Dim elapsedTime, elapsedAve, elapsedOff As TimeSpan
         Dim DATstr_signplus As String = ""
